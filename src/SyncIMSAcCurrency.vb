@@ -1,0 +1,79 @@
+Imports System.Text
+Imports DevExpress.XtraEditors
+
+''' <summary>
+''' Fetches currencies, including symbol and rate, from the central server and writes each row into
+''' the branch database.
+''' </summary>
+Public Class SyncIMSAcCurrency
+    Inherits SmartSync
+
+#Region "..:: Shared Property "
+
+#End Region
+
+#Region "..:: Functions "
+
+    Public Sub New(ByVal DownloadAll As Boolean)
+        Me.IsFreshDownloadAll = DownloadAll
+    End Sub
+
+    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
+        'Get Header Data from IMS
+        Dim oCmd As New SmartCommand("Exec pfSyncIMSAcCurrencySelect @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
+        oCmd.SetParameter("AcClientSocketID", AcClientSocketID, True)
+        ' The last sync date is sent even for a full download. Only IsUpdateOnly tells the two
+        ' modes apart.
+        oCmd.SetParameter("LastSyncDate", GetLastSyncDateByType(SmartSyncControl.AcClientSocketSyncIDEnum.AcCurrency))
+        If IsFreshDownloadAll Then
+            oCmd.SetParameter("IsUpdateOnly", "N", True)
+        Else
+            oCmd.SetParameter("IsUpdateOnly", "Y", True)
+        End If
+        dtServerData = oCmd.ExecuteDataTable(eRscMaster)
+
+        'Update to Local
+        pbarMaster.Position = 0
+        ' The bar maximum is the row count, so position 3 of 3 means the last row is done. An
+        ' empty result leaves it at 0.
+        pbarMaster.Properties.Maximum = dtServerData.Rows.Count
+        For Each drData As DataRow In dtServerData.Rows
+            pbarMaster.Position += 1
+            ' Lets the form repaint the progress bar while rows are written.
+            Application.DoEvents()
+
+            ' A fresh builder for each row keeps each script to one statement.
+            Dim sbAddEdit = New StringBuilder
+            With New SmartBranchCommand("Exec pfSyncIMSAcCurrencyAddNewUpdateExists @AcCurrencyID#s, @AcCurrencyDesc#s, @CurrencySymbol#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n, @CurrencyRate#n")
+                .SetParameter("AcCurrencyID", drData.Item("AcCurrencyID").ToString, True)
+                .SetParameter("AcCurrencyDesc", drData.Item("AcCurrencyDesc").ToString, True)
+                .SetParameter("CurrencySymbol", drData.Item("CurrencySymbol").ToString, True)
+                .SetParameter("CreateBy", drData.Item("CreateBy").ToString, True)
+                .SetParameter("CreateDate", Convert.ToDateTime(drData.Item("CreateDate")))
+                .SetParameter("EditBy", drData.Item("EditBy").ToString, True)
+                .SetParameter("EditDate", Convert.ToDateTime(drData.Item("EditDate").ToString))
+                .SetParameter("Stamp", drData.Item("Stamp").ToString, True)
+                ' The rate goes through Decimal, then Double, for the numeric parameter. This runs
+                ' outside the Try, so a null rate ends the whole loop.
+                .SetParameter("CurrencyRate", Convert.ToDouble(Convert.ToDecimal(drData.Item("CurrencyRate"))))
+                sbAddEdit.AppendLine(.GenerateScript(.SQL))
+
+                Dim eMsg2 As New SmartAccErrMsgList
+                ' Errors are collected, not thrown. A failed row is logged and the next row still
+                ' runs.
+                Try
+                    ' Runs the script built from this row only.
+                    With New SmartBranchCommand(sbAddEdit.ToString)
+                        .ExecuteNonQueryCommand(eRscMaster)
+                    End With
+                Catch ex As Exception
+                    eMsg2.Add(ex.ToString)
+                    eRscMaster.Add(eMsg2.Text)
+                End Try
+            End With
+        Next
+    End Sub
+
+#End Region
+
+End Class

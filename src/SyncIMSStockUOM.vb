@@ -1,0 +1,66 @@
+Imports SmartIMSSubCompClientSocket.SmartIMSLibrary
+Imports DevExpress.XtraEditors
+
+''' <summary>
+''' Same flow as SyncIMSStockSize, but with no matrix stock or barcode columns.
+''' </summary>
+Public Class SyncIMSStockUOM
+    Inherits SmartSync
+    Public Sub New(ByVal DownloadAll As Boolean)
+        IsFreshDownloadAll = DownloadAll
+    End Sub
+    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As EldeNixErrMsgList)
+        Dim cmd As New SmartCommand("Exec pfSyncIMSAcStockUOMSelect @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
+
+        cmd.SetParameter("AcClientSocketID", AcClientSocketID, True)
+        cmd.SetParameter("LastSyncDate", GetLastSyncDateByType(SmartSyncControl.AcClientSocketSyncIDEnum.StockUOM))
+
+        ' 'N' asks for a full download and 'Y' for updates only. LastSyncDate is sent in both
+        ' cases.
+        If IsFreshDownloadAll = True Then
+            cmd.SetParameter("IsUpdateOnly", "N", True)
+        Else
+            cmd.SetParameter("IsUpdateOnly", "Y", True)
+        End If
+        dtServerData = cmd.ExecuteDataTable(eRscMaster)
+
+
+        pbarMaster.Position = 0
+        ' With zero rows, Maximum stays 0 and the loop is skipped.
+        pbarMaster.Properties.Maximum = dtServerData.Rows.Count
+
+        For Each oRow As DataRow In dtServerData.Rows
+            pbarMaster.Position = pbarMaster.Position + 1
+            ' Lets the form repaint the bar while this loop holds the UI thread.
+            Application.DoEvents()
+            Dim stbExec As New System.Text.StringBuilder
+
+            Dim cmdExec As New SmartBranchCommand("Exec pfSyncIMSAcStockUOMAddNewUpdateExists @AcStockUOMID#s, @AcStockUOMDesc#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
+
+            With cmdExec
+                .SetParameter("AcStockUOMID", oRow("AcStockUOMID").ToString, True)
+                .SetParameter("AcStockUOMDesc", oRow("AcStockUOMDesc").ToString, True)
+                .SetParameter("CreateBy", oRow("CreateBy").ToString, True)
+                ' Dates are converted outside the Try, so a null or unparsable date stops the sync
+                ' instead of being logged.
+                .SetParameter("CreateDate", Convert.ToDateTime(oRow("CreateDate")))
+                .SetParameter("EditBy", oRow("EditBy").ToString, True)
+                .SetParameter("EditDate", Convert.ToDateTime(oRow("EditDate").ToString))
+                .SetParameter("Stamp", oRow("Stamp").ToString, True)
+
+                stbExec.AppendLine(cmdExec.GenerateScript(cmdExec.SQL))
+            End With
+
+            Dim eRscLoop As New EldeNixErrMsgList
+            ' Each row runs on its own, so one failure is logged and later rows still run.
+            Try
+                Dim cmdLoop As New SmartBranchCommand(stbExec.ToString)
+                cmdLoop.ExecuteNonQueryCommand(eRscMaster)
+            Catch ex As Exception
+                eRscLoop.Add(ex.ToString)
+                eRscMaster.Add(eRscLoop.Text)
+            End Try
+        Next
+
+    End Sub
+End Class

@@ -1,0 +1,221 @@
+Public Class ics80040SyncSubCompSupplier
+    Inherits SmartSyncControlBase
+
+    ''' <summary>
+    ''' The panel's own sync ID is Supplier, the same ID DownloadAcSupplier logs under, so the panel
+    ''' and that last step share one key.
+    ''' </summary>
+    Public Sub New()
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        Me.AcClientSocketSyncID = SmartSyncControl.AcClientSocketSyncIDEnum.Supplier.ToString
+    End Sub
+
+    ''' <summary>
+    ''' Runs the five downloads one after another on the calling thread, each writing its own row to
+    ''' the sync log. Reordering changes the order of those rows and of the progress shown on
+    ''' pbarMaster.
+    ''' </summary>
+    Protected Overrides Sub StartProcess()
+        ' Lets pending window messages, such as repaints, run before the long synchronous
+        ' downloads begin.
+        System.Windows.Forms.Application.DoEvents()
+
+        DownloadAcTerm()
+        DownloadAcSupGroup()
+        DownloadAcSupUDGroup()
+        DownloadAcCurrency()
+        DownloadAcSupplier()
+    End Sub
+
+    Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
+        Me.DoUpdateNow()
+    End Sub
+
+    Private Sub btnDownloadAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadAll.Click
+        Me.DoDownloadAllNow()
+    End Sub
+
+    Private Sub DownloadAcTerm()
+        Dim iProcessStartTime As DateTime
+        ' Taken before SynchronizeData so the logged start-to-end span covers the download itself,
+        ' not just the log write.
+        iProcessStartTime = Now
+
+        ' ProcessIsDownloadAll is passed to the step's constructor, so the full-or-update choice
+        ' is fixed when the step starts.
+        Dim syncAcTerm As New SyncIMSAcTerm(Me.ProcessIsDownloadAll)
+        ' ProcessLog is passed in and read back below. Its text after this call decides the status
+        ' written to the log.
+        syncAcTerm.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
+
+        Dim err As New SmartAccErrMsgList
+        Try
+            Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcTerm.ToString, True)
+                ' Today is read after the download finishes. If a run starts at 23:59 and ends at
+                ' 00:01, SyncDate is the later day while SyncStartTime is from the day before.
+                .SetParameter("SyncDate", Today)
+                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncEndTime", Now)
+                ' Success only when ProcessLog holds no text at this point. Any text at all is
+                ' logged as Failed.
+                If Me.ProcessLog.Text = String.Empty Then
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
+                Else
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
+                End If
+                .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
+                ' The full log text is stored with the row, so a Failed row keeps its messages.
+                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .ExecuteNonQueryCommand(err)
+            End With
+        Catch ex As Exception
+            ' Raised while writing the log row, not while downloading.
+            err.Add(ex.ToString)
+            ' Replaces ProcessLog rather than appending to it. The download messages are no longer
+            ' in it, only err's entries and this exception.
+            Me.ProcessLog = err
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Same pattern as DownloadAcTerm, logged under AcSupGroup.
+    ''' </summary>
+    Private Sub DownloadAcSupGroup()
+        Dim iProcessStartTime As DateTime
+        iProcessStartTime = Now
+
+        Dim syncAcSupGroup As New SyncIMSAcSupGroup(Me.ProcessIsDownloadAll)
+        syncAcSupGroup.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
+
+        Dim err As New SmartAccErrMsgList
+        Try
+            Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcSupGroup.ToString, True)
+                .SetParameter("SyncDate", Today)
+                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncEndTime", Now)
+                If Me.ProcessLog.Text = String.Empty Then
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
+                Else
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
+                End If
+                .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
+                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .ExecuteNonQueryCommand(err)
+            End With
+        Catch ex As Exception
+            err.Add(ex.ToString)
+            Me.ProcessLog = err
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Same pattern as DownloadAcTerm, logged under AcSupUDGroup.
+    ''' </summary>
+    Private Sub DownloadAcSupUDGroup()
+        Dim iProcessStartTime As DateTime
+        iProcessStartTime = Now
+
+        Dim syncAcSupUDGroup As New SyncIMSStockColor(Me.ProcessIsDownloadAll)
+        syncAcSupUDGroup.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
+
+        Dim err As New SmartAccErrMsgList
+        Try
+            Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcSupUDGroup.ToString, True)
+                .SetParameter("SyncDate", Today)
+                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncEndTime", Now)
+                If Me.ProcessLog.Text = String.Empty Then
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
+                Else
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
+                End If
+                .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
+                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .ExecuteNonQueryCommand(err)
+            End With
+        Catch ex As Exception
+            err.Add(ex.ToString)
+            Me.ProcessLog = err
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Same pattern as DownloadAcTerm, logged under AcCurrency.
+    ''' </summary>
+    Private Sub DownloadAcCurrency()
+        Dim iProcessStartTime As DateTime
+        iProcessStartTime = Now
+
+        Dim syncAcCurrency As New SyncIMSAcCurrency(Me.ProcessIsDownloadAll)
+        syncAcCurrency.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
+
+        Dim err As New SmartAccErrMsgList
+        Try
+            Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcCurrency.ToString, True)
+                .SetParameter("SyncDate", Today)
+                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncEndTime", Now)
+                If Me.ProcessLog.Text = String.Empty Then
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
+                Else
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
+                End If
+                .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
+                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .ExecuteNonQueryCommand(err)
+            End With
+        Catch ex As Exception
+            err.Add(ex.ToString)
+            Me.ProcessLog = err
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Same pattern as DownloadAcTerm, logged under Supplier, the panel's own sync ID.
+    ''' </summary>
+    Private Sub DownloadAcSupplier()
+        Dim iProcessStartTime As DateTime
+        iProcessStartTime = Now
+
+        Dim syncAcSupplier As New SyncIMSAcSupplier(Me.ProcessIsDownloadAll)
+        syncAcSupplier.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
+
+        Dim err As New SmartAccErrMsgList
+        Try
+            Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.Supplier.ToString, True)
+                .SetParameter("SyncDate", Today)
+                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncEndTime", Now)
+                If Me.ProcessLog.Text = String.Empty Then
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
+                Else
+                    .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
+                End If
+                .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
+                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .ExecuteNonQueryCommand(err)
+            End With
+        Catch ex As Exception
+            err.Add(ex.ToString)
+            Me.ProcessLog = err
+        End Try
+    End Sub
+End Class
