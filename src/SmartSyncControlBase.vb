@@ -92,7 +92,7 @@ Public Class SmartSyncControlBase
                     Try
                         Dim scom As New SmartAccLibrary.SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
                         With scom
-                            .SetParameter("AcClientSocketID", SmartIMSSubCompClientLibrary.SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                            .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                             .SetParameter("AcClientSocketSyncID", Me.AcClientSocketSyncID, True)
                             .SetParameter("SyncDate", Today)
                             .SetParameter("SyncStartTime", Me.ProcessStartTime)
@@ -163,7 +163,7 @@ Public Class SmartSyncControlBase
             'Save Setting
             Dim scom As New SmartAccLibrary.SmartCommand("Exec pfSetAcClientSocketSubCompSyncAsSetting @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncAutoRunInMinute#n, @SyncAutoRunEnabled#s")
             With scom
-                .SetParameter("AcClientSocketID", SmartIMSSubCompClientLibrary.SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", Me.AcClientSocketSyncID, True)
                 .SetParameter("SyncAutoRunInMinute", Me.txtSyncAutoRunInMinute.EditValue)
                 If Me.chkSyncAutoRunEnabled.Checked Then
@@ -193,7 +193,7 @@ Public Class SmartSyncControlBase
             'Save Setting
             Dim scom As New SmartAccLibrary.SmartCommand("Exec pfSetAcClientSocketSubCompSyncAsSetting @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncAutoRunInMinute#n, @SyncAutoRunEnabled#s")
             With scom
-                .SetParameter("AcClientSocketID", SmartIMSSubCompClientLibrary.SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
+                .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", Me.AcClientSocketSyncID, True)
                 .SetParameter("SyncAutoRunInMinute", Me.txtSyncAutoRunInMinute.EditValue)
                 If Not Me.chkSyncAutoRunEnabled.Checked Then

@@ -10,7 +10,7 @@ Public Class SyncIMSStockSize
     Public Sub New(ByVal DownloadAll As Boolean)
         IsFreshDownloadAll = DownloadAll
     End Sub
-    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As EldeNixErrMsgList)
+    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
         Dim cmd As New SmartCommand("Exec pfSyncIMSAcStockSizeSelect @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
 
         cmd.SetParameter("AcClientSocketID", AcClientSocketID, True)
@@ -54,7 +54,7 @@ Public Class SyncIMSStockSize
                 stbExec.AppendLine(cmdExec.GenerateScript(cmdExec.SQL))
             End With
 
-            Dim eRscLoop As New EldeNixErrMsgList
+            Dim eRscLoop As New SmartAccErrMsgList
             ' Each row runs as its own command, so a failing row is logged and the remaining rows
             ' still run.
             Try

@@ -10,7 +10,7 @@ Public Class SyncIMSStockUDGroup2
     Public Sub New(ByVal DownloadAll As Boolean)
         IsFreshDownloadAll = DownloadAll
     End Sub
-    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As EldeNixErrMsgList)
+    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
         Dim cmd As New SmartCommand("Exec pfSyncIMSAcStockUDGroup2Select @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
 
         cmd.SetParameter("AcClientSocketID", AcClientSocketID, True)
@@ -56,7 +56,7 @@ Public Class SyncIMSStockUDGroup2
                 stbExec.AppendLine(cmdExec.GenerateScript(cmdExec.SQL))
             End With
 
-            Dim eRscLoop As New EldeNixErrMsgList
+            Dim eRscLoop As New SmartAccErrMsgList
             ' Each row runs on its own, so one failure is logged and later rows still run.
             Try
                 Dim cmdLoop As New SmartBranchCommand(stbExec.ToString)

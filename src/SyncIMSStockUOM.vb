@@ -9,7 +9,7 @@ Public Class SyncIMSStockUOM
     Public Sub New(ByVal DownloadAll As Boolean)
         IsFreshDownloadAll = DownloadAll
     End Sub
-    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As EldeNixErrMsgList)
+    Public Sub SynchronizeData(ByVal pbarMaster As ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
         Dim cmd As New SmartCommand("Exec pfSyncIMSAcStockUOMSelect @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
 
         cmd.SetParameter("AcClientSocketID", AcClientSocketID, True)
@@ -51,7 +51,7 @@ Public Class SyncIMSStockUOM
                 stbExec.AppendLine(cmdExec.GenerateScript(cmdExec.SQL))
             End With
 
-            Dim eRscLoop As New EldeNixErrMsgList
+            Dim eRscLoop As New SmartAccErrMsgList
             ' Each row runs on its own, so one failure is logged and later rows still run.
             Try
                 Dim cmdLoop As New SmartBranchCommand(stbExec.ToString)

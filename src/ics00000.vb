@@ -45,6 +45,7 @@ Public Class ics00000
         'with the current skin changes for native Windows Forms controls 
         DevExpress.LookAndFeel.LookAndFeelHelper.ForceDefaultLookAndFeelChanged()
 
+        Application.Run(ics00000)
     End Sub
 
 #Region "PreLoad Module"

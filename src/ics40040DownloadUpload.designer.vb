@@ -140,7 +140,7 @@ Partial Class ics40040DownloadUpload
         '
         'MyIcs80020SyncSubCompCustomer
         '
-        Me.MyIcs80020SyncSubCompCustomer.AcClientSocketSyncID = "StockCompany"
+        Me.MyIcs80020SyncSubCompCustomer.AcClientSocketSyncID = "Customer"
         Me.MyIcs80020SyncSubCompCustomer.Location = New System.Drawing.Point(570, 11)
         Me.MyIcs80020SyncSubCompCustomer.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.MyIcs80020SyncSubCompCustomer.Name = "MyIcs80020SyncSubCompCustomer"
@@ -211,7 +211,7 @@ Partial Class ics40040DownloadUpload
         '
         'MyIcs80070SyncSubCompPOSPurchaseHistorySource
         '
-        Me.MyIcs80070SyncSubCompPOSPurchaseHistorySource.AcClientSocketSyncID = "Supplier"
+        Me.MyIcs80070SyncSubCompPOSPurchaseHistorySource.AcClientSocketSyncID = "POSPurHistorySource"
         Me.MyIcs80070SyncSubCompPOSPurchaseHistorySource.Location = New System.Drawing.Point(201, 169)
         Me.MyIcs80070SyncSubCompPOSPurchaseHistorySource.Name = "MyIcs80070SyncSubCompPOSPurchaseHistorySource"
         Me.MyIcs80070SyncSubCompPOSPurchaseHistorySource.ProcessAutoRunEnabled = False

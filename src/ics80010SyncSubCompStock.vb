@@ -518,15 +518,4 @@ Public Class ics80010SyncSubCompStock
 
     End Sub
 
-    ''' <summary>
-    ''' Runs the stock-location download. Unlike the other Download methods, it writes no sync-log
-    ''' row, so its timing and status are recorded only in ProcessLog.
-    ''' </summary>
-    Private Sub DownloadStockLocation()
-        Dim lcProcessStartTime As DateTime = Now
-        Dim lcSyncIMSStockLocation As New SyncIMSStockLocation(ProcessIsDownloadAll, Me)
-        ' Any problems are left in ProcessLog for whatever runs next.
-        lcSyncIMSStockLocation.SynchronizeData(pbarMaster, ProcessLog)
-    End Sub
-
 End Class

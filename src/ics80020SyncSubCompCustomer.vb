@@ -175,7 +175,7 @@ Public Class ics80020SyncSubCompCustomer
     ''' </summary>
     Private Sub DownloadAcCusUDGroup()
         Dim DLDate As DateTime = Now
-        Dim SyncObj As New SyncIMSStockColor(Me.ProcessIsDownloadAll)
+        Dim SyncObj As New SyncIMSAcCusUDGroup(Me.ProcessIsDownloadAll)
         SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
 

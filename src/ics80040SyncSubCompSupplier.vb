@@ -124,7 +124,7 @@ Public Class ics80040SyncSubCompSupplier
         Dim iProcessStartTime As DateTime
         iProcessStartTime = Now
 
-        Dim syncAcSupUDGroup As New SyncIMSStockColor(Me.ProcessIsDownloadAll)
+        Dim syncAcSupUDGroup As New SyncIMSAcSupUDGroup(Me.ProcessIsDownloadAll)
         syncAcSupUDGroup.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
 
         Dim err As New SmartAccErrMsgList
