@@ -129,8 +129,7 @@ Namespace DevExpress.XtraEditors
 
         Private ReadOnly Property CaptionHeight As Integer
             Get
-                Dim imageHeight = If(_captionImage Is Nothing, 0, Math.Min(_captionImage.Height, 32) + 6)
-                Return Math.Max(Math.Max(Font.Height + 10, 24), imageHeight)
+                Return Math.Max(Font.Height + 8, 22)
             End Get
         End Property
 
@@ -148,7 +147,7 @@ Namespace DevExpress.XtraEditors
             g.FillRectangle(SystemBrushes.ControlLight, 0, 0, ClientSize.Width, h)
             Dim x = 6
             If _captionImage IsNot Nothing Then
-                Dim side = Math.Min(_captionImage.Height, 32)
+                Dim side = Math.Min(_captionImage.Height, h - 6)
                 Dim width = If(_captionImage.Height = 0, side, _captionImage.Width * side \ _captionImage.Height)
                 g.DrawImage(_captionImage, New Rectangle(x, (h - side) \ 2, width, side))
                 x += width + 4

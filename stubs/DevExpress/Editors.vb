@@ -16,8 +16,6 @@ Namespace DevExpress.XtraEditors
         Public Property ToolTipIconType As ToolTipIconType
         Public Property MenuManager As Object
 
-        Public Overridable Property EditValue As Object
-
         ''' <summary>Called by the editor's Properties when one of them changes.</summary>
         Friend Overridable Sub OnPropertiesChanged()
         End Sub
@@ -66,7 +64,7 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Overrides Property EditValue As Object
+        Public Property EditValue As Object
             Get
                 Return Box.Text
             End Get
@@ -120,15 +118,6 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Overrides Property EditValue As Object
-            Get
-                Return Combo.Text
-            End Get
-            Set(value As Object)
-                Combo.Text = If(IsEmpty(value), "", value.ToString())
-            End Set
-        End Property
-
         ''' <summary>Index in Properties.Items of the current text; -1 clears the text.</summary>
         Public Property SelectedIndex As Integer
             Get
@@ -174,7 +163,7 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property Properties As New RepositoryItemSpinEdit()
 
         ''' <summary>Always a Decimal; ValueChanged is raised when it changes.</summary>
-        Public Overrides Property EditValue As Object
+        Public Property EditValue As Object
             Get
                 Return _value
             End Get
@@ -220,7 +209,7 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property Properties As New RepositoryItemLookUpEdit()
 
         ''' <summary>The chosen row's ValueMember value, Nothing while nothing is chosen.</summary>
-        Public Overrides Property EditValue As Object
+        Public Property EditValue As Object
             Get
                 Return _value
             End Get
@@ -326,7 +315,7 @@ Namespace DevExpress.XtraEditors
         End Property
 
         ''' <summary>Properties.ValueChecked or ValueUnchecked (True/False unless set, e.g. "Y"/"N").</summary>
-        Public Overrides Property EditValue As Object
+        Public Property EditValue As Object
             Get
                 Return If(Checked, Properties.ValueChecked, Properties.ValueUnchecked)
             End Get
@@ -337,6 +326,13 @@ Namespace DevExpress.XtraEditors
 
         Friend Overrides Sub OnPropertiesChanged()
             Box.Text = Properties.Caption
+            Width = Width
+        End Sub
+
+        ' Never narrower than its caption, so the caption is not cut off.
+        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
+            If Box IsNot Nothing Then width = Math.Max(width, Box.PreferredSize.Width)
+            MyBase.SetBoundsCore(x, y, width, height, specified)
         End Sub
     End Class
 
@@ -370,7 +366,7 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Overrides Property EditValue As Object
+        Public Property EditValue As Object
             Get
                 Return _value
             End Get
@@ -459,15 +455,6 @@ Namespace DevExpress.XtraEditors
             Set(value As Integer)
                 _position = Math.Max(0, Math.Min(Properties.Maximum, value))
                 Invalidate()
-            End Set
-        End Property
-
-        Public Overrides Property EditValue As Object
-            Get
-                Return Position
-            End Get
-            Set(value As Object)
-                Position = If(IsEmpty(value), 0, Convert.ToInt32(value))
             End Set
         End Property
 

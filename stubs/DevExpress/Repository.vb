@@ -13,10 +13,7 @@ Namespace DevExpress.XtraEditors.Controls
         End Sub
 
         Public Sub New(kind As ButtonPredefines)
-            Me.Kind = kind
         End Sub
-
-        Public ReadOnly Property Kind As ButtonPredefines
     End Class
 
     Public Class EditorButtonCollection
@@ -39,12 +36,7 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Class LookUpColumnInfo
         Public Sub New(fieldName As String, caption As String)
-            Me.FieldName = fieldName
-            Me.Caption = caption
         End Sub
-
-        Public Property FieldName As String
-        Public Property Caption As String
     End Class
 
     Public Class LookUpColumnInfoCollection

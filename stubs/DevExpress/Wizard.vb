@@ -183,6 +183,12 @@ Namespace DevExpress.XtraWizard
             End If
         End Sub
 
+        ' Under Mono a layout left pending by the designer's ResumeLayout(False) is not run later.
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            PerformLayout()
+        End Sub
+
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
             DescriptionLabel.Size = New Size(Math.Max(0, Header.Width - 36), Header.Height - 34)
