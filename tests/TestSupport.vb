@@ -5,7 +5,7 @@
 Friend Module TestSupport
     Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("SERVER_PORT"), "8099")
     Public ReadOnly Url As String = "http://127.0.0.1:" & Port & "/bin"
-    Private ReadOnly ShippedSettings As String = SmartClientEmbeddedDB.Instance.DatasetFile
+    Private ReadOnly ShippedSettings As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(SmartClientEmbeddedDB).Assembly.Location), "SmartIMSSubCompClientSocket.dat")
 
     Public Function NewID(ByVal sPrefix As String) As String
         Return sPrefix & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
