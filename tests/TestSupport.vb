@@ -75,11 +75,30 @@ Friend Module TestSupport
         Call New SmartCommand(sSql).ExecuteNonQueryCommand(errMsg)
         Assert.Equal("", errMsg.Text)
     End Sub
+
+    ''' <summary>Raises a control's own event as a user's action would (a click, a key).</summary>
+    Public Sub RaiseControlEvent(ByVal target As Control, ByVal sOnMethod As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(sOnMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>Runs one of a form's private event handlers, e.g. a timer tick.</summary>
+    Public Sub RaiseFormHandler(ByVal form As Form, ByVal sHandler As String, ByVal sender As Object)
+        form.GetType.GetMethod(sHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {sender, EventArgs.Empty})
+    End Sub
+
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim deadline As DateTime = Now.AddSeconds(30)
+        Do Until condition() OrElse Now > deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(condition())
+    End Sub
 End Module
 
 ''' <summary>
-''' Answers every message box shown while it lives, keeping each box's caption and text. Reads
-''' the text from Mono's own message box form.
+''' Answers every message box shown while it lives, keeping each box's caption and text (read from
+''' Mono's own message box form), and closes the process log dialog, keeping its text.
 ''' </summary>
 Friend Class MessageBoxAnswerer
     Implements IDisposable
@@ -95,6 +114,12 @@ Friend Class MessageBoxAnswerer
     End Sub
 
     Private Sub FTimer_Tick(sender As Object, e As EventArgs) Handles FTimer.Tick
+        For Each logDialog As ics20020ProcessLog In Application.OpenForms.OfType(Of ics20020ProcessLog).ToList()
+            If FAnswered.Add(logDialog) Then
+                Messages.Add(logDialog.Text & ": " & logDialog.mmLog.Text)
+                logDialog.Close()
+            End If
+        Next
         For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList()
             If FAnswered.Add(box) Then
                 Messages.Add(box.Text & ": " & box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box).ToString)
