@@ -5,7 +5,7 @@
 Public Class MainWindowTests
 
     <Fact>
-    Public Sub MinimizeShowAndDoubleClickMoveTheWindowToAndFromTheTray()
+    Public Sub MinimizeAndTheTrayMenuMoveTheWindowToAndFromTheTray()
         UseFreshSettings()
         Dim main As ics00000 = DownloadUploadTests.MainWindow()
         main.biClose.PerformClick()
@@ -13,11 +13,11 @@ Public Class MainWindowTests
         Assert.True(main.nfiMain.Visible)
         main.ShowToolStripMenuItem.PerformClick()
         Assert.True(main.Visible)
-        main.chkMinimize.EditValue = True
-        RaiseFormHandler(main, "nfiMain_DoubleClick", main.nfiMain)
-        Assert.False(main.Visible)
-        RaiseFormHandler(main, "nfiMain_DoubleClick", main.nfiMain)
+        main.MinimizeToTrayToolStripMenuItem.PerformClick()
         Assert.True(main.Visible)
+        main.chkMinimize.EditValue = True
+        main.MinimizeToTrayToolStripMenuItem.PerformClick()
+        Assert.False(main.Visible)
     End Sub
 
     <Fact>
