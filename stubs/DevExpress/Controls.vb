@@ -171,6 +171,22 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property Appearance As New AppearanceObject()
         Public ReadOnly Property LookAndFeel As New UserLookAndFeel()
+
+        ' Under Mono a layout left pending by the designer's ResumeLayout(False) is not run later.
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            PerformLayout()
+        End Sub
+
+        ' Mono scales the children of an inherited user control once per designer level, which
+        ' pushes them out of the panel; the panels keep the designer's pixel layout instead.
+        Public Shadows Property AutoScaleMode As AutoScaleMode
+            Get
+                Return AutoScaleMode.None
+            End Get
+            Set(value As AutoScaleMode)
+            End Set
+        End Property
     End Class
 
     Public Class StyleController
