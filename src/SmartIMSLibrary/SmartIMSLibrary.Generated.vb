@@ -1,6 +1,6 @@
-' Stands in for the parts of the RemObjects-generated SmartIMSLibrary code that the sources lack:
-' the service factories, the SmartMultiDBLoginService proxy, the complex types TFileInfo,
-' TUserInfo and TDynamodLicenseInfo, and the HTTPChatEvents event-sink invoker.
+' The parts of the generated SmartIMSLibrary code that the sources lack: the service factories,
+' the SmartMultiDBLoginService proxy, the complex types TFileInfo, TUserInfo and
+' TDynamodLicenseInfo, and the HTTPChatEvents event-sink invoker.
 
 Namespace SmartIMSLibrary
 
@@ -26,18 +26,6 @@ Namespace SmartIMSLibrary
 
         Public Sub New(ByVal aMessage As RemObjects.SDK.IMessage, ByVal aClientChannel As RemObjects.SDK.IClientChannel)
             MyBase.New(aMessage, aClientChannel)
-        End Sub
-
-        Public Sub New(ByVal aMessage As RemObjects.SDK.IMessage, ByVal aClientChannel As RemObjects.SDK.IClientChannel, ByVal aOverrideInterfaceName As String)
-            MyBase.New(aMessage, aClientChannel, aOverrideInterfaceName)
-        End Sub
-
-        Public Sub New(ByVal aRemoteService As RemObjects.SDK.IRemoteService)
-            MyBase.New(aRemoteService)
-        End Sub
-
-        Public Sub New(ByVal aRemoteService As RemObjects.SDK.IRemoteService, ByVal aOverrideInterfaceName As String)
-            MyBase.New(aRemoteService, aOverrideInterfaceName)
         End Sub
 
         Protected Overrides Function __GetInterfaceName() As String

@@ -172,18 +172,6 @@ Namespace RemObjects.DataAbstract.Server
             MyBase.New(aMessage, aClientChannel)
         End Sub
 
-        Public Sub New(aMessage As IMessage, aClientChannel As IClientChannel, aOverrideInterfaceName As String)
-            MyBase.New(aMessage, aClientChannel, aOverrideInterfaceName)
-        End Sub
-
-        Public Sub New(aRemoteService As IRemoteService)
-            MyBase.New(aRemoteService)
-        End Sub
-
-        Public Sub New(aRemoteService As IRemoteService, aOverrideInterfaceName As String)
-            MyBase.New(aRemoteService, aOverrideInterfaceName)
-        End Sub
-
         Protected Overrides Function __GetInterfaceName() As String
             Return "MultiDbLoginServiceV5"
         End Function
