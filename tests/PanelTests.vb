@@ -57,6 +57,29 @@ Public Class PanelTests
         Assert.Equal("Success", HqTable(String.Format("Select SyncStatus From AcClientSocketSubCompSyncAsProcessLog Where AcClientSocketSubCompID = '{0}' And AcClientSocketSubCompSyncID = 'StockBarcode'", sSocketID)).Rows(0)(0))
     End Sub
 
+    ''' <summary>
+    ''' The wizard's copy options: a new stock takes only the cost and prices chosen for new stocks
+    ''' (0 for the rest), a held stock changes only those chosen for changes.
+    ''' </summary>
+    <Fact>
+    Public Sub StockPanelCopiesOnlyTheCostAndPricesTheCopyOptionsChoose()
+        UseRegisteredSocket()
+        SmartClientEmbeddedDB.Instance.WritePropertySubCompSyncStockSetting(New AcSubCompSyncStockSetting With {
+            .CopyIfNewStockCost = "Y", .CopyIfNewStockPrice1 = "Y", .CopyIfChangeStockPrice2 = "Y"})
+        SmartClientEmbeddedDB.Instance.RefreshProperty()
+        Dim sStock As String = NewID("S")
+        HqExecute(String.Format("Insert Into AcStockCompany (AcStockCompanyID, AcCompanyID, AcStockID, AcStockUOMID, StockCost, StockPrice1, StockPrice2, EditDate) Values ('{0}', 'HQ', '{0}', 'UNIT', 5, 6, 7, '2001-01-01')", sStock))
+        Dim branchAmounts = Function() BranchTable(String.Format("Select StockCost, StockPrice1, StockPrice2 From AcStockCompany Where AcStockID = '{0}'", sStock)).Rows(0).ItemArray.Select(Function(v) CDec(v)).ToArray()
+        Using panel As New ics80010SyncSubCompStock
+            RunProcess(panel, panel.btnDownloadAll)
+            Assert.Equal({5D, 6D, 0D}, branchAmounts())
+            Threading.Thread.Sleep(1100)
+            HqExecute(String.Format("Update AcStockCompany Set StockCost = 15, StockPrice1 = 16, StockPrice2 = 17, EditDate = GetDate() Where AcStockID = '{0}'", sStock))
+            RunProcess(panel, panel.btnUpdate)
+        End Using
+        Assert.Equal({5D, 6D, 17D}, branchAmounts())
+    End Sub
+
     <Fact>
     Public Sub CustomerPanelCopiesCustomersAndTheirLists()
         UseRegisteredSocket()

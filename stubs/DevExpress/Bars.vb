@@ -9,12 +9,6 @@ Namespace DevExpress.XtraBars
 
     Public Class ItemClickEventArgs
         Inherits EventArgs
-
-        Public Sub New(item As BarItem)
-            Me.Item = item
-        End Sub
-
-        Public ReadOnly Property Item As BarItem
     End Class
 
     Public Enum BarItemLinkAlignment
@@ -41,7 +35,7 @@ Namespace DevExpress.XtraBars
         Public Event ItemClick As ItemClickEventHandler
 
         Public Sub PerformClick()
-            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
+            RaiseEvent ItemClick(Me, New ItemClickEventArgs())
         End Sub
 
         ''' <summary>Makes the Windows Forms control that shows this item in the ribbon or status bar.</summary>

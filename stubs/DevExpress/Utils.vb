@@ -5,7 +5,6 @@
 Namespace DevExpress.Utils
 
     Public Enum ToolTipIconType
-        None
         Hand
     End Enum
 

@@ -7,13 +7,10 @@ Namespace RemObjects.SDK
 
     Public Enum StreamingFormat
         [Default]
-        Base64
     End Enum
 
     Public Enum ParameterDirection
         [In]
-        Out
-        InOut
         ReturnValue
     End Enum
 

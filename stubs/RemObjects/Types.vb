@@ -17,10 +17,6 @@ Namespace RemObjects.SDK.Types
         Public Overloads Function Read(aBuffer As Byte(), aCount As Integer) As Integer
             Return Read(aBuffer, 0, aCount)
         End Function
-
-        Public Sub SaveToStream(aStream As Stream)
-            WriteTo(aStream)
-        End Sub
     End Class
 
 End Namespace

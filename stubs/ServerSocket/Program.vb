@@ -75,8 +75,6 @@ Namespace ServerSocket
                     aReply.Write("Result", Databases.ToArray(), GetType(String()), StreamingFormat.Default)
                 Case "GetDefaultConnectionName"
                     aReply.WriteWideString("Result", Databases(0))
-                Case "GetConnectionString"
-                    aReply.WriteWideString("Result", aRequest.ReadWideString("aConnectionName"))
                 Case "Logout"
                     Sessions.TryRemove(aRequest.ClientID, Nothing)
                 Case "Login"

@@ -662,12 +662,22 @@ CREATE FUNCTION pfsyncsubcompacstockmatrixmselect(p_acclientsocketid text, p_acc
 
 -- The stock copy sends 101 arguments, more than a PostgreSQL function takes (100), so the stand-in
 -- passes a call with more than 100 arguments as one array, name(ARRAY[a1, ..., aN]::text[]).
--- a[n] is acstockcompany's n-th column (see its CREATE TABLE); the CopyIf* flags are stored as sent.
+-- a[n] is acstockcompany's n-th column (see its CREATE TABLE). The branch's copy options pick the
+-- cost (a[8]) and prices 1-5 (a[10] to a[14]) that headquarters' row brings in: for a stock the
+-- branch does not hold yet (no row for its company, stock and UOM) the CopyIfNew* flags a[90] to
+-- a[95], else the CopyIfChange* flags a[96] to a[101]. Where a flag is not "Y", a new stock gets 0
+-- and a held one keeps its own value.
 CREATE FUNCTION pfsyncsubcompacstockcompanyaddnewupdateexists(a text[])
   RETURNS integer LANGUAGE sql AS $$
-  DELETE FROM acstockcompany WHERE acstockcompanyid = a[1] OR (accompanyid, acstockid, acstockuomid) = (a[2], a[3], a[4]);
-  INSERT INTO acstockcompany VALUES (a[1], a[2], a[3], a[4], a[5], a[6], tonum(a[7]), tonum(a[8]),
-    tonum(a[9]), tonum(a[10]), tonum(a[11]), tonum(a[12]), tonum(a[13]), tonum(a[14]), tonum(a[15]),
+  WITH old AS (DELETE FROM acstockcompany WHERE acstockcompanyid = a[1]
+      OR (accompanyid, acstockid, acstockuomid) = (a[2], a[3], a[4]) RETURNING *)
+  INSERT INTO acstockcompany SELECT a[1], a[2], a[3], a[4], a[5], a[6], tonum(a[7]),
+    CASE WHEN f[1] = 'Y' THEN tonum(a[8]) WHEN isnew THEN 0 ELSE o.stockcost END, tonum(a[9]),
+    CASE WHEN f[2] = 'Y' THEN tonum(a[10]) WHEN isnew THEN 0 ELSE o.stockprice1 END,
+    CASE WHEN f[3] = 'Y' THEN tonum(a[11]) WHEN isnew THEN 0 ELSE o.stockprice2 END,
+    CASE WHEN f[4] = 'Y' THEN tonum(a[12]) WHEN isnew THEN 0 ELSE o.stockprice3 END,
+    CASE WHEN f[5] = 'Y' THEN tonum(a[13]) WHEN isnew THEN 0 ELSE o.stockprice4 END,
+    CASE WHEN f[6] = 'Y' THEN tonum(a[14]) WHEN isnew THEN 0 ELSE o.stockprice5 END, tonum(a[15]),
     a[16], a[17], a[18], a[19], a[20], a[21], a[22], a[23], a[24], a[25], a[26], a[27], a[28],
     a[29], a[30], a[31], a[32], a[33], a[34], a[35]::timestamp, a[36], a[37]::timestamp,
     tonum(a[38]), a[39], tonum(a[40]), tonum(a[41]), tonum(a[42]), tonum(a[43]), tonum(a[44]),
@@ -677,7 +687,10 @@ CREATE FUNCTION pfsyncsubcompacstockcompanyaddnewupdateexists(a text[])
     tonum(a[74]), tonum(a[75]), tonum(a[76]), tonum(a[77]), tonum(a[78]), tonum(a[79]),
     tonum(a[80]), tonum(a[81]), tonum(a[82]), tonum(a[83]), tonum(a[84]), tonum(a[85]),
     tonum(a[86]), tonum(a[87]), tonum(a[88]), a[89], a[90], a[91], a[92], a[93], a[94], a[95],
-    a[96], a[97], a[98], a[99], a[100], a[101]);
+    a[96], a[97], a[98], a[99], a[100], a[101]
+  FROM (VALUES (1)) n LEFT JOIN old o ON (o.accompanyid, o.acstockid, o.acstockuomid) = (a[2], a[3], a[4])
+    CROSS JOIN LATERAL (SELECT o.acstockcompanyid IS NULL,
+      CASE WHEN o.acstockcompanyid IS NULL THEN a[90:95] ELSE a[96:101] END) c(isnew, f);
   SELECT 1 $$;
 
 CREATE FUNCTION pfsyncsubcompacstockbarcodeaddnewupdateexists(p_acstockbarcodeid text,
