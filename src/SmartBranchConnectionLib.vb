@@ -297,7 +297,7 @@ Public Class SmartBranchCommand
                     Case "d", "D"
                         drFilters(0)("value") = String.Format("'{0}'", ParamValue.ToString("yyyy-MM-dd"))
                     Case "t", "T"
-                        drFilters(0)("value") = String.Format("'{0}'", ParamValue.ToString("yyyy-MM-dd HH:mm:ss"))
+                        drFilters(0)("value") = String.Format("'{0}'", ParamValue.ToString("yyyy-MM-dd HH:mm:ss.fff"))
                     Case Else
                         drFilters(0)("value") = String.Format("'{0}'", ParamValue)
                 End Select
@@ -355,7 +355,7 @@ Public Class SmartBranchCommand
                     Case "s", "S"
                         drFilters(0)("value") = String.Format("'{0}'", ParamValue)
                     Case "n", "N"
-                        drFilters(0)("value") = ParamValue
+                        drFilters(0)("value") = ParamValue.ToString(CultureInfo.InvariantCulture)
                     Case "d", "D"
                         drFilters(0)("value") = String.Format("'{0}'", ParamValue.ToString("yyyy-MM-dd"))
                     Case "t", "T"
@@ -606,6 +606,9 @@ Public Class SmartBranchConnectionLib
             With FSmartClientChannel
                 .TargetUrl = sTargetURL
             End With
+            FInstance.ServerURL = sTargetURL
+            FInstance.ServiceName = sServiceName
+            FInstance.SmartRemoteService.ServiceName = sServiceName
         End If
 
         Return FInstance

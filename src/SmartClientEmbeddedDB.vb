@@ -152,11 +152,8 @@ Public Class SmartClientEmbeddedDB
                 Me.AcClientSocketID = oAcApp.Item("AcClientSocketID").ToString
                 Me.AcCompanyID = oAcApp.Item("AcCompanyID").ToString
                 Me.EnableLogFile = oAcApp.Item("EnableLogFile").ToString
-                ' These two cells are assigned without ToString. An empty cell read as DBNull
-                ' raises an error here, while the ToString reads above turn it into an empty
-                ' string.
-                Me.ImageDownloadRowPerBatch = oAcApp.Item("ImageDownloadRowPerBatch")
-                Me.ImageUpdateRowPerBatch = oAcApp.Item("ImageUpdateRowPerBatch")
+                Me.ImageDownloadRowPerBatch = oAcApp.Item("ImageDownloadRowPerBatch").ToString
+                Me.ImageUpdateRowPerBatch = oAcApp.Item("ImageUpdateRowPerBatch").ToString
 
                 Dim oAcServer As DataRow = .Tables("AcServerConnection").Rows(0)
                 With Me.ServerConnection
@@ -167,7 +164,7 @@ Public Class SmartClientEmbeddedDB
                     ' below use the same mapping, so renaming a column means changing both sides.
                     .AcServerDatabase = oAcServer.Item("LastDatabaseName").ToString
                     .AcServerUserName = oAcServer.Item("LastUserName").ToString
-                    .AcServerPassword = oAcServer.Item("LastPassword").ToString
+                    .AcServerPassword = UnprotectPassword(oAcServer.Item("LastPassword").ToString)
                 End With
 
                 Dim oAcBranch As DataRow = .Tables("AcBranchConnection").Rows(0)
@@ -177,7 +174,7 @@ Public Class SmartClientEmbeddedDB
                     .AcServerProtocol = oAcBranch.Item("AcServerProtocol").ToString
                     .AcServerDatabase = oAcBranch.Item("LastDatabaseName").ToString
                     .AcServerUserName = oAcBranch.Item("LastUserName").ToString
-                    .AcServerPassword = oAcBranch.Item("LastPassword").ToString
+                    .AcServerPassword = UnprotectPassword(oAcBranch.Item("LastPassword").ToString)
                     ' The branch's company ID sits in the branch table, apart from the
                     ' application's AcCompanyID. It is written only by
                     ' WritePropertyBranchCompanyID.
@@ -285,7 +282,7 @@ Public Class SmartClientEmbeddedDB
                     .Rows(0)!AcServerPort = myServerConnection.AcServerPort
                     .Rows(0)!AcServerProtocol = myServerConnection.AcServerProtocol
                     .Rows(0)!LastUserName = myServerConnection.AcServerUserName
-                    .Rows(0)!LastPassword = myServerConnection.AcServerPassword
+                    .Rows(0)!LastPassword = ProtectPassword(myServerConnection.AcServerPassword)
                     .Rows(0)!LastDatabaseName = myServerConnection.AcServerDatabase
                 End With
 
@@ -312,7 +309,7 @@ Public Class SmartClientEmbeddedDB
                     .Rows(0)!AcServerPort = myBranchConnection.AcServerPort
                     .Rows(0)!AcServerProtocol = myBranchConnection.AcServerProtocol
                     .Rows(0)!LastUserName = myBranchConnection.AcServerUserName
-                    .Rows(0)!LastPassword = myBranchConnection.AcServerPassword
+                    .Rows(0)!LastPassword = ProtectPassword(myBranchConnection.AcServerPassword)
                     .Rows(0)!LastDatabaseName = myBranchConnection.AcServerDatabase
                 End With
 
@@ -400,6 +397,28 @@ Public Class SmartClientEmbeddedDB
                 .Dispose()
             End Try
         End With
+    End Function
+
+    ''' <summary>
+    ''' The connection passwords are kept in the file protected for the user who saved them (the
+    ''' system's data protection), so other local users cannot read them. An empty password stays
+    ''' empty.
+    ''' </summary>
+    Private Shared Function ProtectPassword(ByVal sPassword As String) As String
+        If sPassword = String.Empty Then Return sPassword
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(sPassword), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>
+    ''' A value that does not unprotect, such as a password saved before it was protected, is read
+    ''' as it stands.
+    ''' </summary>
+    Private Shared Function UnprotectPassword(ByVal sStored As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(sStored), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return sStored
+        End Try
     End Function
 
 #End Region

@@ -192,6 +192,9 @@ Public Class SmartConnectionLib
             With SmartClientChannel
                 .TargetUrl = sTargetURL
             End With
+            FInstance.ServerURL = sTargetURL
+            FInstance.ServiceName = sServiceName
+            FInstance.SmartRemoteService.ServiceName = sServiceName
         End If
         Return FInstance
     End Function
@@ -222,6 +225,7 @@ Public Class SmartConnectionLib
         Dim p_objBusiness As New SmartCommand("Select SystemVersion + ' Build ' + SystemBuildNumber AS iCenterVersion, SmartSQLClientSocketCompatibleVersion From AcSystem")
         Dim astrError As New SmartAccErrMsgList
         Dim tblDataReturn As DataTable = p_objBusiness.ExecuteDataTable(astrError)
+        If astrError.Count > 0 Then Throw New Exception(astrError.Text)
         If tblDataReturn.Rows.Count > 0 Then
             SmartUpdaterInfo.Instance.iCenterVersion = tblDataReturn.Rows.Item(0)("iCenterVersion")
             SmartUpdaterInfo.Instance.iCenterSocketCompatibleVersion = tblDataReturn.Rows.Item(0)("SmartSQLClientSocketCompatibleVersion")

@@ -158,23 +158,29 @@ Public Class SyncIMSStockBOM
         ' FMyUI's handle has not been created.
         FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {dwKeterangan, False, False})
 
-        dwPart = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(dwState.FileName, dwState.ChunkNo, dwState.ChunkSize)
+        Try
+            dwPart = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(dwState.FileName, dwState.ChunkNo, dwState.ChunkSize)
 
-        Dim buff As Byte() = New Byte(dwPart.Length - 1) {}
-        dwPart.Read(buff, buff.Length)
+            Dim buff As Byte() = New Byte(dwPart.Length - 1) {}
+            dwPart.Read(buff, buff.Length)
 
-        SyncLock MyLock
-            ' Chunks finish in any order, so each one seeks to its own offset, e.g. chunk 3 of
-            ' 65536 bytes starts at 131072. Seek and Write share one stream, so they must stay
-            ' inside the same lock.
-            dwState.FileStream.Position = dwState.ChunkSize * (dwState.ChunkNo - 1)
-            dwState.FileStream.Write(buff, 0, buff.Length)
-        End SyncLock
+            SyncLock MyLock
+                ' Chunks finish in any order, so each one seeks to its own offset, e.g. chunk 3 of
+                ' 65536 bytes starts at 131072. Seek and Write share one stream, so they must stay
+                ' inside the same lock.
+                dwState.FileStream.Position = dwState.ChunkSize * (dwState.ChunkNo - 1)
+                dwState.FileStream.Write(buff, 0, buff.Length)
+            End SyncLock
 
-        Dim dwFi As DateTime = DateTime.Now
-        Dim dwDuration As TimeSpan = dwFi - dwStart
-        dwKeterangan = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", dwFi.ToString("HH:mm:ss:ffff"), dwState.ChunkNo, CLng(dwDuration.TotalMilliseconds).ToString)
-        FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {dwKeterangan, True, False})
+            Dim dwFi As DateTime = DateTime.Now
+            Dim dwDuration As TimeSpan = dwFi - dwStart
+            dwKeterangan = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", dwFi.ToString("HH:mm:ss:ffff"), dwState.ChunkNo, CLng(dwDuration.TotalMilliseconds).ToString)
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {dwKeterangan, True, False})
+        Catch ex As Exception
+            ' A failed chunk is reported like the others and still counts down below, so the
+            ' last worker closes the stream and no exception ends the process.
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {ex.Message, False, False})
+        End Try
 
         ' Only the worker that brings the counter to zero closes the stream. Closing earlier would
         ' cut off chunks still being written.
@@ -207,6 +213,8 @@ Public Class SyncIMSStockBOM
 
             ' Go forth and spawn
             Dim dwChunkCount As Integer = ChunkCount
+            ' With no chunk to queue, no worker would close the stream.
+            If dwChunkCount = 0 Then dwFileStream.Close()
             Dim dwThreadState As DownloadThreadState
             ' ChunkCount was read once above because reading it resets AsyncOpsCount. ChunkSize
             ' must match the value used to count the chunks, or the offsets will not line up.
@@ -351,11 +359,11 @@ Public Class SyncIMSStockBrand
                 .SetParameter("AcStockBrandID", dr.Item("AcStockBrandID").ToString, True)
                 .SetParameter("AcStockBrandDesc", dr.Item("AcStockBrandDesc").ToString, True)
                 .SetParameter("CreateBy", dr.Item("CreateBy").ToString, True)
-                ' This conversion sits outside the Try, so a null or empty date throws and stops
-                ' the remaining rows.
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one stops the
+                ' remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(dr.Item("CreateDate")))
                 .SetParameter("EditBy", dr.Item("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(dr.Item("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(dr.Item("EditDate")), "", dr.Item("EditDate")))
                 .SetParameter("Stamp", dr.Item("Stamp").ToString, True)
                 ' IMS TypeCode 1303011669
                 .SetParameter("MatrixBrandStockID", dr.Item("MatrixBrandStockID").ToString, True)
@@ -409,11 +417,11 @@ Public Class SyncIMSStockCategory
                 .SetParameter("AcStockCategoryID", dr.Item("AcStockCategoryID").ToString, True)
                 .SetParameter("AcStockCategoryDesc", dr.Item("AcStockCategoryDesc").ToString, True)
                 .SetParameter("CreateBy", dr.Item("CreateBy").ToString, True)
-                ' This conversion sits outside the Try, so a null or empty date stops the
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one stops the
                 ' remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(dr.Item("CreateDate")))
                 .SetParameter("EditBy", dr.Item("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(dr.Item("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(dr.Item("EditDate")), "", dr.Item("EditDate")))
                 .SetParameter("Stamp", dr.Item("Stamp").ToString, True)
                 ' IMS TypeCode 1303011930
                 .SetParameter("MatrixCategoryStockID", dr.Item("MatrixCategoryStockID").ToString, True)
@@ -465,11 +473,11 @@ Public Class SyncIMSStockColor
                 .SetParameter("AcStockColorID", dr.Item("AcStockColorID").ToString, True)
                 .SetParameter("AcStockColorDesc", dr.Item("AcStockColorDesc").ToString, True)
                 .SetParameter("CreateBy", dr.Item("CreateBy").ToString, True)
-                ' This conversion sits outside the Try, so a null or empty date stops the
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one stops the
                 ' remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(dr.Item("CreateDate")))
                 .SetParameter("EditBy", dr.Item("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(dr.Item("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(dr.Item("EditDate")), "", dr.Item("EditDate")))
                 .SetParameter("Stamp", dr.Item("Stamp").ToString, True)
                 ' IMS TypeCode 1303011958
                 .SetParameter("MatrixColorStockID", dr.Item("MatrixColorStockID").ToString, True)

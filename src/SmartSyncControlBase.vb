@@ -74,6 +74,7 @@ Public Class SmartSyncControlBase
                         Me.ProcessLogDetail = String.Format("Success. Time Elapsed : {0}", Me.ProcessEndTime.Subtract(Me.ProcessStartTime).TotalSeconds.ToString("0.0000 secs"))
                     End If
                 Catch ex As Exception
+                    Me.ProcessLog.Add(ex.ToString)
                     Me.lblNextProcessTime.Text = "Process failed."
                     Me.ProcessLogDetail = "Failed. " & vbCrLf & ex.ToString
                     Me.ProcessStatus = ProcessStatusEnum.Failed
@@ -103,10 +104,10 @@ Public Class SmartSyncControlBase
                             .ExecuteNonQueryCommand(slogmsg)
                         End With
                     Catch ex As Exception
-                        ' A failed log write replaces ProcessLog with that error.
                         slogmsg.Add(ex.ToString)
-                        Me.ProcessLog = slogmsg
                     End Try
+                    ' A failed log write is added to ProcessLog after the run's own messages.
+                    If slogmsg.Count > 0 Then Me.ProcessLog.Add(slogmsg.Text)
 
                     ' A manual trigger applies to one run only, and later runs revert to Auto.
                     Me.ProcessTriggerMethod = ProcessTriggerMethodEnum.Auto

@@ -48,11 +48,11 @@ Public Class SyncIMSAcArea
                 .SetParameter("AcAreaID", drData.Item("AcAreaID").ToString, True)
                 .SetParameter("AcAreaDesc", drData.Item("AcAreaDesc").ToString, True)
                 .SetParameter("CreateBy", drData.Item("CreateBy").ToString, True)
-                ' The conversions run outside the Try. A value that fails to convert ends the
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one ends the
                 ' whole loop, not just this row.
                 .SetParameter("CreateDate", Convert.ToDateTime(drData.Item("CreateDate")))
                 .SetParameter("EditBy", drData.Item("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(drData.Item("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(drData.Item("EditDate")), "", drData.Item("EditDate")))
                 .SetParameter("Stamp", drData.Item("Stamp").ToString, True)
                 ' The call is rendered to text here and executed below by a separate command.
                 sbAddEdit.AppendLine(.GenerateScript(.SQL))

@@ -49,13 +49,13 @@ Public Class SyncIMSAcCurrency
                 .SetParameter("AcCurrencyDesc", drData.Item("AcCurrencyDesc").ToString, True)
                 .SetParameter("CurrencySymbol", drData.Item("CurrencySymbol").ToString, True)
                 .SetParameter("CreateBy", drData.Item("CreateBy").ToString, True)
-                .SetParameter("CreateDate", Convert.ToDateTime(drData.Item("CreateDate")))
+                .SetParameter("CreateDate", If(IsDBNull(drData.Item("CreateDate")), "", drData.Item("CreateDate")))
                 .SetParameter("EditBy", drData.Item("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(drData.Item("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(drData.Item("EditDate")), "", drData.Item("EditDate")))
                 .SetParameter("Stamp", drData.Item("Stamp").ToString, True)
-                ' The rate goes through Decimal, then Double, for the numeric parameter. This runs
-                ' outside the Try, so a null rate ends the whole loop.
-                .SetParameter("CurrencyRate", Convert.ToDouble(Convert.ToDecimal(drData.Item("CurrencyRate"))))
+                ' The rate goes through Decimal, then Double, for the numeric parameter. A null
+                ' date or rate is sent as NULL.
+                .SetParameter("CurrencyRate", If(IsDBNull(drData.Item("CurrencyRate")), "", Convert.ToDouble(Convert.ToDecimal(drData.Item("CurrencyRate")))))
                 sbAddEdit.AppendLine(.GenerateScript(.SQL))
 
                 Dim eMsg2 As New SmartAccErrMsgList

@@ -48,11 +48,11 @@ Public Class SyncIMSAcCusGroup
                 .SetParameter("AcCusGroupID", drData.Item("AcCusGroupID").ToString, True)
                 .SetParameter("AcCusGroupDesc", drData.Item("AcCusGroupDesc").ToString, True)
                 .SetParameter("CreateBy", drData.Item("CreateBy").ToString, True)
-                ' Conversions happen before the Try. A value that cannot be converted stops the
+                ' A null EditDate is sent as NULL. CreateDate is converted before the Try, so a null one stops the
                 ' loop for all remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(drData.Item("CreateDate")))
                 .SetParameter("EditBy", drData.Item("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(drData.Item("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(drData.Item("EditDate")), "", drData.Item("EditDate")))
                 .SetParameter("Stamp", drData.Item("Stamp").ToString, True)
                 ' The parameterised call is rendered to script text, which a second command
                 ' executes.

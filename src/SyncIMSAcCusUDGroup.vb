@@ -35,11 +35,11 @@ Public Class SyncIMSAcCusUDGroup
             cmdMaster.SetParameter("AcCusUDGroupID", drv("AcCusUDGroupID").ToString, True)
             cmdMaster.SetParameter("AcCusUDGroupDesc", drv("AcCusUDGroupDesc").ToString, True)
             cmdMaster.SetParameter("CreateBy", drv("CreateBy").ToString, True)
-            ' Convert.ToDateTime throws on a null or unparsable date. This runs outside the Try,
+            ' A null EditDate is sent as NULL. Convert.ToDateTime throws on a null CreateDate outside the Try,
             ' so it stops the sync rather than logging the row.
             cmdMaster.SetParameter("CreateDate", Convert.ToDateTime(drv("CreateDate")))
             cmdMaster.SetParameter("EditBy", drv("EditBy").ToString, True)
-            cmdMaster.SetParameter("EditDate", Convert.ToDateTime(drv("EditDate").ToString))
+            cmdMaster.SetParameter("EditDate", If(IsDBNull(drv("EditDate")), "", drv("EditDate")))
             cmdMaster.SetParameter("Stamp", drv("Stamp").ToString, True)
             sbScript.AppendLine(cmdMaster.GenerateScript(cmdMaster.SQL))
             Dim eRsc As New SmartAccErrMsgList

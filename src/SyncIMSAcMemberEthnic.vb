@@ -35,11 +35,11 @@ Public Class SyncIMSAcMemberEthnic
             cmdMaster.SetParameter("AcMemberEthnicID", drv("AcMemberEthnicID").ToString, True)
             cmdMaster.SetParameter("AcMemberEthnicDesc", drv("AcMemberEthnicDesc").ToString, True)
             cmdMaster.SetParameter("CreateBy", drv("CreateBy").ToString, True)
-            ' A null or unparsable CreateDate or EditDate throws here, before the Try, which ends
-            ' the sync instead of recording the row.
+            ' A null CreateDate throws here, before the Try, which ends the sync instead of
+            ' recording the row. A null EditDate is sent as NULL.
             cmdMaster.SetParameter("CreateDate", Convert.ToDateTime(drv("CreateDate")))
             cmdMaster.SetParameter("EditBy", drv("EditBy").ToString, True)
-            cmdMaster.SetParameter("EditDate", Convert.ToDateTime(drv("EditDate").ToString))
+            cmdMaster.SetParameter("EditDate", If(IsDBNull(drv("EditDate")), "", drv("EditDate")))
             cmdMaster.SetParameter("Stamp", drv("Stamp").ToString, True)
             sbScript.AppendLine(cmdMaster.GenerateScript(cmdMaster.SQL))
             Dim eRsc As New SmartAccErrMsgList

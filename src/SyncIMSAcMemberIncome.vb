@@ -35,11 +35,11 @@ Public Class SyncIMSAcMemberIncome
             cmdMaster.SetParameter("AcMemberIncomeID", drv("AcMemberIncomeID").ToString, True)
             cmdMaster.SetParameter("AcMemberIncomeDesc", drv("AcMemberIncomeDesc").ToString, True)
             cmdMaster.SetParameter("CreateBy", drv("CreateBy").ToString, True)
-            ' Convert.ToDateTime throws on DBNull or an empty string. This is outside the Try, so
-            ' it aborts the sync rather than logging the row.
+            ' Convert.ToDateTime throws on a null CreateDate. This is outside the Try, so it
+            ' aborts the sync rather than logging the row. A null EditDate is sent as NULL.
             cmdMaster.SetParameter("CreateDate", Convert.ToDateTime(drv("CreateDate")))
             cmdMaster.SetParameter("EditBy", drv("EditBy").ToString, True)
-            cmdMaster.SetParameter("EditDate", Convert.ToDateTime(drv("EditDate").ToString))
+            cmdMaster.SetParameter("EditDate", If(IsDBNull(drv("EditDate")), "", drv("EditDate")))
             cmdMaster.SetParameter("Stamp", drv("Stamp").ToString, True)
             sbScript.AppendLine(cmdMaster.GenerateScript(cmdMaster.SQL))
             Dim eRsc As New SmartAccErrMsgList

@@ -35,11 +35,11 @@ Public Class SyncIMSAcMemberOccupation
             cmdMaster.SetParameter("AcMemberOccupationID", drv("AcMemberOccupationID").ToString, True)
             cmdMaster.SetParameter("AcMemberOccupationDesc", drv("AcMemberOccupationDesc").ToString, True)
             cmdMaster.SetParameter("CreateBy", drv("CreateBy").ToString, True)
-            ' A null or unparsable CreateDate or EditDate throws here, outside the Try, so the
-            ' sync stops instead of the row being logged.
+            ' A null CreateDate throws here, outside the Try, so the sync stops instead of the
+            ' row being logged. A null EditDate is sent as NULL.
             cmdMaster.SetParameter("CreateDate", Convert.ToDateTime(drv("CreateDate")))
             cmdMaster.SetParameter("EditBy", drv("EditBy").ToString, True)
-            cmdMaster.SetParameter("EditDate", Convert.ToDateTime(drv("EditDate").ToString))
+            cmdMaster.SetParameter("EditDate", If(IsDBNull(drv("EditDate")), "", drv("EditDate")))
             cmdMaster.SetParameter("Stamp", drv("Stamp").ToString, True)
             sbScript.AppendLine(cmdMaster.GenerateScript(cmdMaster.SQL))
             Dim eRsc As New SmartAccErrMsgList

@@ -12,7 +12,7 @@ Public Class SyncIMSAcPOSPurchaseHistorySource
     Public Sub SynchronizeData(pbarMaster As ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
         Dim cmdSmartMaster As New SmartCommand("Exec pfSyncIMSAcPOSPurchaseHistorySourceSelect @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
         cmdSmartMaster.SetParameter("AcClientSocketID", AcClientSocketID, True)
-        cmdSmartMaster.SetParameter("LastSyncDate", GetLastSyncDateByType(SmartSyncControl.AcClientSocketSyncIDEnum.Supplier))
+        cmdSmartMaster.SetParameter("LastSyncDate", GetLastSyncDateByType(SmartSyncControl.AcClientSocketSyncIDEnum.POSPurHistorySource))
         If IsFreshDownloadAll = True Then
             cmdSmartMaster.SetParameter("IsUpdateOnly", "N", True)
         Else
@@ -24,10 +24,12 @@ Public Class SyncIMSAcPOSPurchaseHistorySource
 
         Dim sbScript As New Text.StringBuilder
         ' The truncate and every insert go into one script inside one transaction, so the table is
-        ' emptied and refilled together.
+        ' emptied and refilled together. Only a full download empties it; an update keeps the
+        ' rows that did not change.
         sbScript.AppendLine("BEGIN TRAN")
-        sbScript.AppendLine("TRUNCATE TABLE AcPOSPurchaseHistorySource")
-        ' When no rows come back, the script still truncates and leaves the table empty.
+        If IsFreshDownloadAll Then sbScript.AppendLine("TRUNCATE TABLE AcPOSPurchaseHistorySource")
+        ' When a full download returns no rows, the script still truncates and leaves the table
+        ' empty.
         For Each drv As DataRow In dtServerData.Rows
             pbarMaster.Position += 1
             Application.DoEvents()
@@ -40,7 +42,7 @@ Public Class SyncIMSAcPOSPurchaseHistorySource
             cmdMaster.SetParameter("CreateBy", drv("CreateBy").ToString, True)
             cmdMaster.SetParameter("CreateDate", Convert.ToDateTime(drv("CreateDate")))
             cmdMaster.SetParameter("EditBy", drv("EditBy").ToString, True)
-            cmdMaster.SetParameter("EditDate", Convert.ToDateTime(drv("EditDate")))
+            cmdMaster.SetParameter("EditDate", If(IsDBNull(drv("EditDate")), "", drv("EditDate")))
             ' Convert.ToInt32 rounds a fractional stamp. It throws on DBNull or values outside
             ' Int32 range, and that happens outside the Try.
             cmdMaster.SetParameter("Stamp", Convert.ToInt32(drv("Stamp")))

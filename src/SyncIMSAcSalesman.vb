@@ -45,11 +45,11 @@ Public Class SyncIMSAcSalesman
 				.SetParameter("SmAddress", rw("SmAddress").ToString, True)
 				.SetParameter("SmNotes", rw("SmNotes").ToString, True)
 				.SetParameter("CreateBy", rw("CreateBy").ToString, True)
-				' These conversions sit outside the Try, so a null or unparsable date ends the
-				' whole sync, not just this row.
+				' CreateDate is converted outside the Try, so a null one ends the whole sync,
+				' not just this row. A null EditDate is sent as NULL.
 				.SetParameter("CreateDate", Convert.ToDateTime(rw("CreateDate")))
 				.SetParameter("EditBy", rw("EditBy").ToString, True)
-				.SetParameter("EditDate", Convert.ToDateTime(rw("EditDate").ToString))
+				.SetParameter("EditDate", If(IsDBNull(rw("EditDate")), "", rw("EditDate")))
 				.SetParameter("Stamp", rw("Stamp").ToString, True)
 				.SetParameter("Active", rw("Active").ToString, True)
 				' A null commission throws here. A value such as 12.5 passes through Decimal

@@ -36,9 +36,8 @@ Public Class SyncIMSAcSalesmanGroup
 				.SetParameter("CreateBy", rw("CreateBy").ToString, True)
 				.SetParameter("CreateDate", Convert.ToDateTime(rw("CreateDate")))
 				.SetParameter("EditBy", rw("EditBy").ToString, True)
-				' EditDate goes through ToString, so a null becomes an empty string and throws
-				' FormatException. That stops all remaining rows.
-				.SetParameter("EditDate", Convert.ToDateTime(rw("EditDate").ToString))
+				' A null EditDate is sent as NULL.
+				.SetParameter("EditDate", If(IsDBNull(rw("EditDate")), "", rw("EditDate")))
 				.SetParameter("Stamp", rw("Stamp").ToString, True)
 				sm.AppendLine(.GenerateScript(.SQL))
 			End With

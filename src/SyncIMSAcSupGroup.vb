@@ -34,7 +34,7 @@ Public Class SyncIMSAcSupGroup
 				.SetParameter("CreateBy", rw("CreateBy").ToString, True)
 				.SetParameter("CreateDate", Convert.ToDateTime(rw("CreateDate")))
 				.SetParameter("EditBy", rw("EditBy").ToString, True)
-				.SetParameter("EditDate", Convert.ToDateTime(rw("EditDate").ToString))
+				.SetParameter("EditDate", If(IsDBNull(rw("EditDate")), "", rw("EditDate")))
 				' Stamp goes in as text. A null column becomes an empty string rather than NULL.
 				.SetParameter("Stamp", rw("Stamp").ToString, True)
 				' Each row is rendered to its own SQL text and run separately, so a failure is

@@ -37,7 +37,7 @@ Public Class SyncIMSAcTerm
 				.SetParameter("CreateBy", rw("CreateBy").ToString, True)
 				.SetParameter("CreateDate", Convert.ToDateTime(rw("CreateDate")))
 				.SetParameter("EditBy", rw("EditBy").ToString, True)
-				.SetParameter("EditDate", Convert.ToDateTime(rw("EditDate").ToString))
+				.SetParameter("EditDate", If(IsDBNull(rw("EditDate")), "", rw("EditDate")))
 				.SetParameter("Stamp", rw("Stamp").ToString, True)
 				sm.AppendLine(.GenerateScript(.SQL))
 			End With

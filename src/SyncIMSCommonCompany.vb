@@ -11,7 +11,7 @@ Public Class SyncIMSCommonCompany
 	Public Sub SynchronizeData(pbarMaster As DevExpress.XtraEditors.ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
 		Dim com As New SmartCommand("Exec pfSyncIMSAcCompanySelect @AcClientSocketID#s, @IsUpdateOnly#s, @LastSyncDate#t")
 		com.SetParameter("AcClientSocketID", Me.AcClientSocketID, True)
-		com.SetParameter("LastSyncDate", GetLastSyncDateByType(SmartSyncControl.AcClientSocketSyncIDEnum.StockColor))
+		com.SetParameter("LastSyncDate", GetLastSyncDateByType(SmartSyncControl.AcClientSocketSyncIDEnum.Company))
 
 		If Me.IsFreshDownloadAll = True Then
 			com.SetParameter("IsUpdateOnly", "N", True)
@@ -49,12 +49,11 @@ Public Class SyncIMSCommonCompany
 				' ReportHeader passes through as text. A null arrives as an empty string.
 				.SetParameter("ReportHeader", rw("ReportHeader").ToString, True)
 				.SetParameter("CreateBy", rw("CreateBy").ToString, True)
-				' Both date conversions run before the Try, so a bad date ends the sync for all
-				' remaining rows. EditDate parses the text form, which depends on the current
-				' culture.
+				' CreateDate is converted before the Try, so a null one ends the sync for all
+				' remaining rows. A null EditDate is sent as NULL.
 				.SetParameter("CreateDate", Convert.ToDateTime(rw("CreateDate")))
 				.SetParameter("EditBy", rw("EditBy").ToString, True)
-				.SetParameter("EditDate", Convert.ToDateTime(rw("EditDate").ToString))
+				.SetParameter("EditDate", If(IsDBNull(rw("EditDate")), "", rw("EditDate")))
 				.SetParameter("Stamp", rw("Stamp").ToString, True)
 				sm.AppendLine(.GenerateScript(.SQL))
 			End With

@@ -54,11 +54,11 @@ Public Class SyncIMSCommonLocation
                 .SetParameter("Contact2", lDataRow("Contact2").ToString, True)
                 .SetParameter("Attention", lDataRow("Attention").ToString, True)
                 .SetParameter("CreateBy", lDataRow("CreateBy").ToString, True)
-                ' Convert.ToDateTime throws on a DBNull or empty date. These conversions sit
-                ' outside the Try, so such a row stops the whole loop.
+                ' Convert.ToDateTime throws on a null CreateDate outside the Try, so such a row
+                ' stops the whole loop. A null EditDate is sent as NULL.
                 .SetParameter("CreateDate", Convert.ToDateTime(lDataRow("CreateDate")))
                 .SetParameter("EditBy", lDataRow("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(lDataRow("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(lDataRow("EditDate")), "", lDataRow("EditDate")))
                 .SetParameter("Stamp", lDataRow("Stamp").ToString, True)
             End With
 

@@ -183,28 +183,34 @@ Public Class SyncIMSStockBarcode
         Dim tmpStr As String = String.Format("{0}: Downloading chunk#{1} has been started...", StartTime.ToString("HH:mm:ss:ffff"), State.ChunkNo)
         FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {tmpStr, False, False})
 
-        ' ChunkNo is 1-based.
-        Result = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(State.FileName, State.ChunkNo, State.ChunkSize)
+        Try
+            ' ChunkNo is 1-based.
+            Result = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(State.FileName, State.ChunkNo, State.ChunkSize)
 
-        '
-        'Move to position
-        '
-        Dim aBuffer(CInt(Result.Length - 1)) As Byte
-        Result.Read(aBuffer, aBuffer.Length)
-        SyncLock MyLock
-            ' Chunks finish in any order, so each one seeks to its own offset. Example: chunk 3 of
-            ' 65536 bytes starts at 131072. Seek and write share one lock, so no other thread can
-            ' move the position between them.
-            State.FileStream.Position = State.ChunkSize * (State.ChunkNo - 1)
-            State.FileStream.Write(aBuffer, 0, aBuffer.Length)
-        End SyncLock
+            '
+            'Move to position
+            '
+            Dim aBuffer(CInt(Result.Length - 1)) As Byte
+            Result.Read(aBuffer, aBuffer.Length)
+            SyncLock MyLock
+                ' Chunks finish in any order, so each one seeks to its own offset. Example: chunk 3 of
+                ' 65536 bytes starts at 131072. Seek and write share one lock, so no other thread can
+                ' move the position between them.
+                State.FileStream.Position = State.ChunkSize * (State.ChunkNo - 1)
+                State.FileStream.Write(aBuffer, 0, aBuffer.Length)
+            End SyncLock
 
-        '
-        'Save to file
-        EndTime = DateTime.Now
-        Dim TimeDiff As TimeSpan = EndTime - StartTime
-        tmpStr = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", EndTime.ToString("HH:mm:ss:ffff"), State.ChunkNo, TimeDiff.Milliseconds.ToString)
-        FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {tmpStr, True, False})
+            '
+            'Save to file
+            EndTime = DateTime.Now
+            Dim TimeDiff As TimeSpan = EndTime - StartTime
+            tmpStr = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", EndTime.ToString("HH:mm:ss:ffff"), State.ChunkNo, CLng(TimeDiff.TotalMilliseconds).ToString)
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {tmpStr, True, False})
+        Catch ex As Exception
+            ' A failed chunk is reported like the others and still counts down below, so the
+            ' last worker closes the stream and no exception ends the process.
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), New Object() {ex.Message, False, False})
+        End Try
 
         ' Only the thread that brings the counter to zero goes on to flush and close the shared
         ' stream.
@@ -237,6 +243,8 @@ Public Class SyncIMSStockBarcode
         System.Threading.ThreadPool.SetMaxThreads(10, 512)
         ' Read once before queuing, because the getter resets AsyncOpsCount and the bar maximum.
         Dim tmpChunkCount As Integer = Me.ChunkCount
+        ' With no chunk to queue, no worker would close the stream.
+        If tmpChunkCount = 0 Then TargetStream.Close()
         For I As Integer = 1 To tmpChunkCount
             ' Every chunk writes to the same TargetStream.
             ThreadPool.QueueUserWorkItem(AddressOf DownloadFilePart, New DownloadThreadState(String.Empty, TargetFileName, TargetDirectory, TargetStream, Me.ChunkSize, I))

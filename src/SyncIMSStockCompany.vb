@@ -146,29 +146,35 @@ Partial Public Class SyncIMSStockCompany
         ' bar updates therefore never come from a pool thread.
         Me.FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), lLogText, False, False)
 
-        lChunkData = SmartConnectionLib.Instance().SmartDynamicSQL.DownloadFilePart(lThreadState.FileName, _
-                                                                                    lThreadState.ChunkNo, _
-                                                                                    lThreadState.ChunkSize)
-        ' The received Binary is copied into an array of exactly its length, so a shorter last
-        ' chunk writes only the bytes it holds.
-        Dim lChunkBytes As Byte() = New Byte(lChunkData.Length - 1) {}
-        lChunkData.Read(lChunkBytes, lChunkBytes.Length)
+        Try
+            lChunkData = SmartConnectionLib.Instance().SmartDynamicSQL.DownloadFilePart(lThreadState.FileName, _
+                                                                                        lThreadState.ChunkNo, _
+                                                                                        lThreadState.ChunkSize)
+            ' The received Binary is copied into an array of exactly its length, so a shorter last
+            ' chunk writes only the bytes it holds.
+            Dim lChunkBytes As Byte() = New Byte(lChunkData.Length - 1) {}
+            lChunkData.Read(lChunkBytes, lChunkBytes.Length)
 
-        SyncLock MyLock
-            ' Every worker shares one FileStream, so setting Position and writing must happen
-            ' together under the lock. Otherwise another thread could move the position between
-            ' the two calls. Chunks are numbered from 1, so chunk n starts at ChunkSize × (n − 1).
-            ' With 64 KB chunks, chunk 3 starts at byte 131072. Because each chunk is written at
-            ' its own offset, chunks can finish in any order.
-            lThreadState.FileStream.Position = lThreadState.ChunkSize * (lThreadState.ChunkNo - 1)
-            lThreadState.FileStream.Write(lChunkBytes, 0, lChunkBytes.Length)
-        End SyncLock
+            SyncLock MyLock
+                ' Every worker shares one FileStream, so setting Position and writing must happen
+                ' together under the lock. Otherwise another thread could move the position between
+                ' the two calls. Chunks are numbered from 1, so chunk n starts at ChunkSize × (n − 1).
+                ' With 64 KB chunks, chunk 3 starts at byte 131072. Because each chunk is written at
+                ' its own offset, chunks can finish in any order.
+                lThreadState.FileStream.Position = lThreadState.ChunkSize * (lThreadState.ChunkNo - 1)
+                lThreadState.FileStream.Write(lChunkBytes, 0, lChunkBytes.Length)
+            End SyncLock
 
-        Dim lFinishTime As DateTime = Now
-        Dim lTimeElapsed As TimeSpan = lFinishTime - lStartTime
-        lLogText = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.",
-                                 lFinishTime.ToString("HH:mm:ss:ffff"), lThreadState.ChunkNo, lTimeElapsed.Milliseconds.ToString())
-        Me.FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), lLogText, True, False)
+            Dim lFinishTime As DateTime = Now
+            Dim lTimeElapsed As TimeSpan = lFinishTime - lStartTime
+            lLogText = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.",
+                                     lFinishTime.ToString("HH:mm:ss:ffff"), lThreadState.ChunkNo, CLng(lTimeElapsed.TotalMilliseconds).ToString())
+            Me.FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), lLogText, True, False)
+        Catch ex As Exception
+            ' A failed chunk is reported like the others and still counts down below, so the
+            ' last worker closes the stream and no exception ends the process.
+            Me.FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), ex.Message, False, False)
+        End Try
 
         ' Each finished chunk decrements the shared counter. Only the worker that brings it to
         ' zero flushes and closes the stream and signals AsyncOpsAreDoneEvent, so the file stays
@@ -201,6 +207,8 @@ Partial Public Class SyncIMSStockCompany
         ' ChunkCount is read once, before queuing, because reading it resets the shared counter
         ' and the progress bar maximum.
         Dim lNumChunk As Integer = Me.ChunkCount
+        ' With no chunk to queue, no worker would close the stream.
+        If lNumChunk = 0 Then lFileStream.Close()
         For i As Integer = 1 To lNumChunk
             Dim lThreadState As New DownloadThreadState(String.Empty, ltarget_filename, _
                                                         lTargerDirectory, lFileStream, _

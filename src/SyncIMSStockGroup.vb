@@ -43,7 +43,7 @@ Public Class SyncIMSStockGroup
                 .SetParameter("CreateBy", drw("CreateBy").ToString, True)
                 .SetParameter("CreateDate", Convert.ToDateTime(drw("CreateDate")))
                 .SetParameter("EditBy", drw("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(drw("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(drw("EditDate")), "", drw("EditDate")))
                 .SetParameter("Stamp", drw("Stamp").ToString, True)
                 .SetParameter("MatrixGroupStockID", drw("MatrixGroupStockID").ToString, True)
                 .SetParameter("MatrixGroupBarcode", drw("MatrixGroupBarcode").ToString, True)

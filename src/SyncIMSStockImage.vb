@@ -184,22 +184,28 @@ Public Class SyncIMSStockImage
         ' Invoke is synchronous, so the worker waits until the UI thread has handled the
         ' message.
         FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), LogMessage, False, False)
-        MyImage = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(aStateData.FileName, aStateData.ChunkNo, aStateData.ChunkSize)
+        Try
+            MyImage = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(aStateData.FileName, aStateData.ChunkNo, aStateData.ChunkSize)
 
-        ' The buffer is sized to the bytes actually returned, so a shorter last chunk writes
-        ' only its own length.
-        Dim byteArray(CInt(MyImage.Length - 1)) As Byte
-        MyImage.Read(byteArray, byteArray.Length)
-        ' Setting Position and calling Write on the shared stream must happen as one step, or
-        ' another chunk could move the position in between.
-        SyncLock MyLock
-            aStateData.FileStream.Position = (aStateData.ChunkSize * (aStateData.ChunkNo - 1))
-            aStateData.FileStream.Write(byteArray, 0, byteArray.Length)
-        End SyncLock
-        Dim eTime As DateTime = DateTime.Now
-        Dim tDifference As TimeSpan = eTime - sTime
-        LogMessage = System.String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", eTime.ToString("HH:mm:ss:ffff"), aStateData.ChunkNo, tDifference.Milliseconds.ToString())
-        FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), LogMessage, True, False)
+            ' The buffer is sized to the bytes actually returned, so a shorter last chunk writes
+            ' only its own length.
+            Dim byteArray(CInt(MyImage.Length - 1)) As Byte
+            MyImage.Read(byteArray, byteArray.Length)
+            ' Setting Position and calling Write on the shared stream must happen as one step, or
+            ' another chunk could move the position in between.
+            SyncLock MyLock
+                aStateData.FileStream.Position = (aStateData.ChunkSize * (aStateData.ChunkNo - 1))
+                aStateData.FileStream.Write(byteArray, 0, byteArray.Length)
+            End SyncLock
+            Dim eTime As DateTime = DateTime.Now
+            Dim tDifference As TimeSpan = eTime - sTime
+            LogMessage = System.String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", eTime.ToString("HH:mm:ss:ffff"), aStateData.ChunkNo, CLng(tDifference.TotalMilliseconds).ToString())
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), LogMessage, True, False)
+        Catch ex As Exception
+            ' A failed chunk is reported like the others and still counts down below, so the
+            ' last worker closes the stream and no exception ends the process.
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), ex.Message, False, False)
+        End Try
         ' Only the thread that brings the count to zero closes the stream. This depends on
         ' AsyncOpsCount holding the chunk count before any work item is queued.
         If Interlocked.Decrement(AsyncOpsCount) > 0 Then Return
@@ -231,6 +237,8 @@ Public Class SyncIMSStockImage
         ' Reading ChunkCount here sets AsyncOpsCount and the progress bar maximum before the
         ' first chunk is queued.
         Dim ChunkCount As Integer = Me.ChunkCount
+        ' With no chunk to queue, no worker would close the stream.
+        If ChunkCount = 0 Then TargetFile.Close()
         For ChunkNo As Integer = 1 To ChunkCount
             Dim MyThreadState As New DownloadThreadState(String.Empty, FileName, DownloadFolder, TargetFile, Me.ChunkSize, ChunkNo)
             ThreadPool.QueueUserWorkItem(AddressOf DownloadFilePart, MyThreadState)
@@ -261,10 +269,14 @@ Public Class SyncIMSStockImage
             Dim Rows() As DataRow = dtStockList.Select("IsSync Is Null")
 
             BatchSQLCommand.Length = 0
-            BatchSQLCommand.Append("Select b.AcCompanyID,b.AcStockID,b.AcStockUOMID,b.ImageDisplay,b.CreateBy,b.CreateDate,b.EditBy From AcStockCompany a Join AcStockPOSImage b On a.AcCompanyID=b.AcCompanyID And a.AcStockID=b.AcStockID And a.AcStockUOMID=b.AcStockUOMID Where a.StockBarcode In(")
+            ' Only this company's stocks, as in the list above: another company's stock may share
+            ' a barcode.
+            Dim CompanyCommand As New SmartCommand("Select b.AcCompanyID,b.AcStockID,b.AcStockUOMID,b.ImageDisplay,b.CreateBy,b.CreateDate,b.EditBy From AcStockCompany a Join AcStockPOSImage b On a.AcCompanyID=b.AcCompanyID And a.AcStockID=b.AcStockID And a.AcStockUOMID=b.AcStockUOMID Where a.AcCompanyID=@AcCompanyID#s And a.StockBarcode In(")
+            CompanyCommand.SetParameter("AcCompanyID", AcCompanyID, True)
+            BatchSQLCommand.Append(CompanyCommand.GenerateScript(CompanyCommand.SQL))
             Dim SyncRowCount As Integer = 0
             For Each drStock As DataRow In Rows
-                If SyncRowCount > DownloadBatchLimit Then Exit For
+                If SyncRowCount >= DownloadBatchLimit Then Exit For
 
                 Dim SQLCommand As New SmartCommand("@StockBarcode#s")
                 SQLCommand.SetParameter("StockBarcode", drStock("StockBarcode").ToString, True)

@@ -195,25 +195,31 @@ Public Class SyncIMSStockLocation
         Dim CurrentMsgValue As String = String.Format("{0}: Downloading chunk#{1} has been started...", StartTime.ToString("HH:mm:ss:ffff"), DownloadState.ChunkNo)
         FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), CurrentMsgValue, False, False)
 
-        ResultStream = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(DownloadState.FileName, DownloadState.ChunkNo, DownloadState.ChunkSize)
+        Try
+            ResultStream = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(DownloadState.FileName, DownloadState.ChunkNo, DownloadState.ChunkSize)
 
-        ' Read from the stream 
-        Dim buf As Byte() = New Byte(CInt((DirectCast((ResultStream), MemoryStream).Length - 1)) + 1 - 1) {}
-        ResultStream.Read(buf, buf.Length)
-        ' Seek and write must stay together under the lock. Otherwise another thread could move
-        ' Position between them. Chunk 3 at 64K lands at offset 131072.
-        SyncLock MyLock
-            ' Move to the correct position in the file where the chunk should be saved
-            DownloadState.FileStream.Position = (DownloadState.ChunkSize) * (CInt((DownloadState.ChunkNo - 1)))
-            ' and write the data to the file
-            DownloadState.FileStream.Write(buf, 0, buf.Length)
-        End SyncLock
+            ' Read from the stream 
+            Dim buf As Byte() = New Byte(CInt((DirectCast((ResultStream), MemoryStream).Length - 1)) + 1 - 1) {}
+            ResultStream.Read(buf, buf.Length)
+            ' Seek and write must stay together under the lock. Otherwise another thread could move
+            ' Position between them. Chunk 3 at 64K lands at offset 131072.
+            SyncLock MyLock
+                ' Move to the correct position in the file where the chunk should be saved
+                DownloadState.FileStream.Position = (DownloadState.ChunkSize) * (CInt((DownloadState.ChunkNo - 1)))
+                ' and write the data to the file
+                DownloadState.FileStream.Write(buf, 0, buf.Length)
+            End SyncLock
 
-        DoneTime = Date.Now()
-        TimeDiff = DoneTime - StartTime
+            DoneTime = Date.Now()
+            TimeDiff = DoneTime - StartTime
 
-        CurrentMsgValue = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", DoneTime.ToString("HH:mm:ss:ffff"), DownloadState.ChunkNo, TimeDiff.Milliseconds.ToString())
-        FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), CurrentMsgValue, True, False)
+            CurrentMsgValue = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", DoneTime.ToString("HH:mm:ss:ffff"), DownloadState.ChunkNo, CLng(TimeDiff.TotalMilliseconds).ToString())
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), CurrentMsgValue, True, False)
+        Catch ex As Exception
+            ' A failed chunk is reported like the others and still counts down below, so the
+            ' last worker closes the stream and no exception ends the process.
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), ex.Message, False, False)
+        End Try
 
         ' Whichever thread brings the count to zero signals completion and closes the shared
         ' stream, whatever its chunk number.
@@ -251,7 +257,7 @@ Public Class SyncIMSStockLocation
                 Directory.CreateDirectory(DownloadDirectory)
             End If
 
-            ' This stream is handed to every chunk worker and is closed by the last one, not here.
+            ' This stream is handed to every chunk worker and is closed by the last one.
             Dim FileStream As FileStream = New FileStream((DownloadDirectory & "\") + FileName, FileMode.Create, FileAccess.Write)
 
             ' Adjust maximum concurrent downloads here
@@ -259,6 +265,8 @@ Public Class SyncIMSStockLocation
 
             ' Count chunks first
             Dim ChunksCount As Integer = ChunkCount
+            ' With no chunk to queue, no worker would close the stream.
+            If ChunksCount = 0 Then FileStream.Close()
 
             ' Queue all chunk downloads
             For I As Integer = 1 To ChunksCount
@@ -349,11 +357,11 @@ Public Class SyncIMSStockLocation
                     ' table is the export.
                     mydtServer.ReadXml(FTargetDownloadDirectory & FTargetDownloadFileID & ".xml")
                     Try
-                        ' Any bulk-copy failure is reported as "No stock to download." and the run
-                        ' continues.
                         bulkCopy.WriteToServer(mydtServer.Tables(0))
                     Catch
-                        eRscMaster.Add("No stock to download.")
+                        ' A failed bulk copy goes on to the outer Catch with its own error, so the
+                        ' download-all below never runs on partial staging rows.
+                        Throw
                     End Try
 
                     pbarMaster.Position += 1

@@ -172,24 +172,30 @@ Public Class SyncIMSStockMatrix
         ' Worker threads cannot touch the progress bar, so log calls go through Invoke onto
         ' the UI thread. Invoke waits until the UI thread has run AddToLog.
         FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), DebugString, False, False)
-        ChunkStream = SmartConnectionLib.Instance().SmartDynamicSQL.DownloadFilePart(state.FileName, state.ChunkNo, state.ChunkSize)
-        ' New Byte(Length - 1) allocates exactly Length bytes. An empty chunk gives an empty
-        ' array and writes nothing.
-        data = New Byte(CInt(ChunkStream.Length - 1)) {}
-        ChunkStream.Read(data, data.Length)
-        SyncLock MyLock
-            ' Chunk numbers are 1-based, so chunk n starts at ChunkSize * (n - 1). Chunk 3 at
-            ' 64K starts at 131072. Setting Position and writing must happen under one lock
-            ' because all threads share a single FileStream. Chunks may finish in any order,
-            ' and the offset puts each one in place.
-            state.FileStream.Position = state.ChunkSize * (state.ChunkNo - 1)
-            state.FileStream.Write(data, 0, data.Length)
-        End SyncLock
+        Try
+            ChunkStream = SmartConnectionLib.Instance().SmartDynamicSQL.DownloadFilePart(state.FileName, state.ChunkNo, state.ChunkSize)
+            ' New Byte(Length - 1) allocates exactly Length bytes. An empty chunk gives an empty
+            ' array and writes nothing.
+            data = New Byte(CInt(ChunkStream.Length - 1)) {}
+            ChunkStream.Read(data, data.Length)
+            SyncLock MyLock
+                ' Chunk numbers are 1-based, so chunk n starts at ChunkSize * (n - 1). Chunk 3 at
+                ' 64K starts at 131072. Setting Position and writing must happen under one lock
+                ' because all threads share a single FileStream. Chunks may finish in any order,
+                ' and the offset puts each one in place.
+                state.FileStream.Position = state.ChunkSize * (state.ChunkNo - 1)
+                state.FileStream.Write(data, 0, data.Length)
+            End SyncLock
 
-        TimeNow2 = DateTime.Now
-        TimeDiff = TimeNow2 - TimeNow
-        DebugString = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", TimeNow2.ToString("HH:mm:ss:ffff"), state.ChunkNo, TimeDiff.Milliseconds.ToString())
-        FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), DebugString, True, False)
+            TimeNow2 = DateTime.Now
+            TimeDiff = TimeNow2 - TimeNow
+            DebugString = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", TimeNow2.ToString("HH:mm:ss:ffff"), state.ChunkNo, CLng(TimeDiff.TotalMilliseconds).ToString())
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), DebugString, True, False)
+        Catch ex As Exception
+            ' A failed chunk is reported like the others and still counts down below, so the
+            ' last worker closes the stream and no exception ends the process.
+            FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), ex.Message, False, False)
+        End Try
         ' Each thread decrements only after its own write. Only the thread that brings the
         ' count to zero closes the stream, and by then every other chunk has finished writing.
         ' Interlocked keeps two threads from both seeing the same value.
@@ -203,7 +209,8 @@ Public Class SyncIMSStockMatrix
     End Sub
     ''' <summary>
     ''' This queues one thread-pool work item per chunk of the server zip and returns without
-    ''' waiting for them. The workers own the stream from here on, and the last one closes it.
+    ''' waiting for them. The workers own the stream from here on, and the last one closes it;
+    ''' with no chunk it is closed here.
     ''' Nothing happens when the file is not on the server.
     ''' </summary>
     Private Sub StartDownloadFile()
@@ -230,6 +237,8 @@ Public Class SyncIMSStockMatrix
         ' before any chunk is queued. A chunk that finished before the reset would decrement a
         ' stale count, and reading the property again mid-download would restart the count.
         Dim chunkCountValue As Integer = ChunkCount()
+        ' With no chunk to queue, no worker would close the stream.
+        If chunkCountValue = 0 Then fileStream.Close()
         Dim i As Integer = 1
         While i <= chunkCountValue
             ' The state carries the shared stream and a 1-based chunk number. Each work item
@@ -427,11 +436,11 @@ Public Class SyncIMSStockMatrix
                         sbBranchM.SetParameter("MatrixUDGroup3StockID", item.Item("MatrixUDGroup3StockID").ToString, True)
                         sbBranchM.SetParameter("MatrixUDGroup3Barcode", item.Item("MatrixUDGroup3Barcode").ToString, True)
                         sbBranchM.SetParameter("CreateBy", item.Item("CreateBy").ToString, True)
-                        ' These dates are converted without the null check used for the child
-                        ' rows, so a null date aborts the run.
+                        ' CreateDate is converted without the null check used for the child rows,
+                        ' so a null one aborts the run. A null EditDate is sent as NULL.
                         sbBranchM.SetParameter("CreateDate", Convert.ToDateTime(item.Item("CreateDate")))
                         sbBranchM.SetParameter("EditBy", item.Item("EditBy").ToString, True)
-                        sbBranchM.SetParameter("EditDate", Convert.ToDateTime(item.Item("EditDate")))
+                        sbBranchM.SetParameter("EditDate", If(IsDBNull(item.Item("EditDate")), "", item.Item("EditDate")))
                         sbBranchM.SetParameter("Stamp", Convert.ToInt32(item.Item("Stamp")))
                         sbBranchM.SetParameter("AcTaxIDSupply", item.Item("AcTaxIDSupply").ToString, True)
                         sbBranchM.SetParameter("AcTaxIDPurchase", item.Item("AcTaxIDPurchase").ToString, True)

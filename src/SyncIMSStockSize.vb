@@ -42,11 +42,11 @@ Public Class SyncIMSStockSize
                 .SetParameter("AcStockSizeID", oRow("AcStockSizeID").ToString, True)
                 .SetParameter("AcStockSizeDesc", oRow("AcStockSizeDesc").ToString, True)
                 .SetParameter("CreateBy", oRow("CreateBy").ToString, True)
-                ' Dates are converted outside the Try, so a null or unparsable date ends the whole
-                ' sync instead of being logged.
+                ' CreateDate is converted outside the Try, so a null one ends the whole sync
+                ' instead of being logged. A null EditDate is sent as NULL.
                 .SetParameter("CreateDate", Convert.ToDateTime(oRow("CreateDate")))
                 .SetParameter("EditBy", oRow("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(oRow("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(oRow("EditDate")), "", oRow("EditDate")))
                 .SetParameter("Stamp", oRow("Stamp").ToString, True)
                 .SetParameter("MatrixSizeStockID", oRow("MatrixSizeStockID").ToString, True)
                 .SetParameter("MatrixSizeBarcode", oRow("MatrixSizeBarcode").ToString, True)

@@ -42,13 +42,12 @@ Public Class SyncIMSStockUDGroup1
                 .SetParameter("AcStockUDGroup1ID", oRow("AcStockUDGroup1ID").ToString, True)
                 .SetParameter("AcStockUDGroup1Desc", oRow("AcStockUDGroup1Desc").ToString, True)
                 .SetParameter("CreateBy", oRow("CreateBy").ToString, True)
-                ' Dates are converted outside the Try, so a null or unparsable date stops the sync
-                ' instead of being logged.
+                ' CreateDate is converted outside the Try, so a null one stops the sync instead
+                ' of being logged.
                 .SetParameter("CreateDate", Convert.ToDateTime(oRow("CreateDate")))
                 .SetParameter("EditBy", oRow("EditBy").ToString, True)
-                ' EditDate goes through its string form and is parsed back with the current
-                ' culture.
-                .SetParameter("EditDate", Convert.ToDateTime(oRow("EditDate").ToString))
+                ' A null EditDate is sent as NULL.
+                .SetParameter("EditDate", If(IsDBNull(oRow("EditDate")), "", oRow("EditDate")))
                 .SetParameter("Stamp", oRow("Stamp").ToString, True)
                 .SetParameter("MatrixUDGroup1StockID", oRow("MatrixUDGroup1StockID").ToString, True)
                 .SetParameter("MatrixUDGroup1Barcode", oRow("MatrixUDGroup1Barcode").ToString, True)

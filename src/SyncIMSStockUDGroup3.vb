@@ -42,13 +42,12 @@ Public Class SyncIMSStockUDGroup3
                 .SetParameter("AcStockUDGroup3ID", oRow("AcStockUDGroup3ID").ToString, True)
                 .SetParameter("AcStockUDGroup3Desc", oRow("AcStockUDGroup3Desc").ToString, True)
                 .SetParameter("CreateBy", oRow("CreateBy").ToString, True)
-                ' Dates are converted outside the Try, so a null or unparsable date stops the sync
-                ' instead of being logged.
+                ' CreateDate is converted outside the Try, so a null one stops the sync instead
+                ' of being logged.
                 .SetParameter("CreateDate", Convert.ToDateTime(oRow("CreateDate")))
                 .SetParameter("EditBy", oRow("EditBy").ToString, True)
-                ' EditDate goes through its string form and is parsed back with the current
-                ' culture.
-                .SetParameter("EditDate", Convert.ToDateTime(oRow("EditDate").ToString))
+                ' A null EditDate is sent as NULL.
+                .SetParameter("EditDate", If(IsDBNull(oRow("EditDate")), "", oRow("EditDate")))
                 .SetParameter("Stamp", oRow("Stamp").ToString, True)
                 .SetParameter("MatrixUDGroup3StockID", oRow("MatrixUDGroup3StockID").ToString, True)
                 .SetParameter("MatrixUDGroup3Barcode", oRow("MatrixUDGroup3Barcode").ToString, True)

@@ -41,11 +41,11 @@ Public Class SyncIMSStockUOM
                 .SetParameter("AcStockUOMID", oRow("AcStockUOMID").ToString, True)
                 .SetParameter("AcStockUOMDesc", oRow("AcStockUOMDesc").ToString, True)
                 .SetParameter("CreateBy", oRow("CreateBy").ToString, True)
-                ' Dates are converted outside the Try, so a null or unparsable date stops the sync
-                ' instead of being logged.
+                ' CreateDate is converted outside the Try, so a null one stops the sync instead
+                ' of being logged. A null EditDate is sent as NULL.
                 .SetParameter("CreateDate", Convert.ToDateTime(oRow("CreateDate")))
                 .SetParameter("EditBy", oRow("EditBy").ToString, True)
-                .SetParameter("EditDate", Convert.ToDateTime(oRow("EditDate").ToString))
+                .SetParameter("EditDate", If(IsDBNull(oRow("EditDate")), "", oRow("EditDate")))
                 .SetParameter("Stamp", oRow("Stamp").ToString, True)
 
                 stbExec.AppendLine(cmdExec.GenerateScript(cmdExec.SQL))

@@ -13,6 +13,7 @@ Partial Class ics00000
     Protected Overrides Sub Dispose(ByVal isDisposing As Boolean)
         If isDisposing Then
             nfiMain.Dispose()
+            If components IsNot Nothing Then components.Dispose()
         End If
 
         MyBase.Dispose(isDisposing)

@@ -182,6 +182,7 @@ Public Class ics00000
                         Me.lblConnectStatus.Visible = True
                         SmartLib.CloseAllMDI(Me)
                         SmartConnectionLib.Instance().SmartLoginService.Logout()
+                        SmartBranchConnectionLib.Instance().SmartLoginService.Logout()
                         Exit Sub
                     End If
 
@@ -192,6 +193,7 @@ Public Class ics00000
                         Me.lblConnectStatus.Visible = True
                         SmartLib.CloseAllMDI(Me)
                         SmartConnectionLib.Instance().SmartLoginService.Logout()
+                        SmartBranchConnectionLib.Instance().SmartLoginService.Logout()
                         Exit Sub
                     End If
 
@@ -274,9 +276,11 @@ Public Class ics00000
     ''' </summary>
     Public Sub PerformSignOut()
         Try
-            SmartConnectionLib.Instance().SmartLoginService.Logout()
-            SmartBranchConnectionLib.Instance().SmartLoginService.Logout()
-
+            Try
+                SmartConnectionLib.Instance().SmartLoginService.Logout()
+            Finally
+                SmartBranchConnectionLib.Instance().SmartLoginService.Logout()
+            End Try
 
         Catch ex As Exception
             lblConnectStatus.Text = "Failed to connect to server. Please retry."
@@ -303,7 +307,7 @@ Public Class ics00000
     End Sub
 
     Private Sub MinimizeToTrayToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MinimizeToTrayToolStripMenuItem.Click
-        MinimizeToTray()
+        MinimizeToTray(True)
     End Sub
 
     Private Sub nfiMain_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nfiMain.DoubleClick

@@ -395,6 +395,7 @@ Public Class ics20040SetupWizard
         Catch ex As Exception
             ErrMsgList.Add(ex.ToString)
             MessageBox.Show(ErrMsgList.Text, "Check Client Socket ID Is Exists", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ' Text shows the lookup's NullText while nothing is selected, so this literal must match
@@ -444,7 +445,7 @@ Public Class ics20040SetupWizard
                     MsgList.Add(ex.ToString)
                     If MsgList.Count > 0 Then
                         RefreshLabelStatus(String.Format("Register Client Socket ID: {0} failed. Please retry.", txtAcClientSocketSubCompID.EditValue), False)
-                        MessageBox.Show(String.Format("Register Client Socket ID: {0} failed." & vbCrLf & vbCrLf & MsgList.Text, txtAcClientSocketSubCompID.EditValue), "Register", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        MessageBox.Show(String.Format("Register Client Socket ID: {0} failed.", txtAcClientSocketSubCompID.EditValue) & vbCrLf & vbCrLf & MsgList.Text, "Register", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                 End Try
             End If

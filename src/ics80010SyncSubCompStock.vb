@@ -71,12 +71,11 @@ Public Class ics80010SyncSubCompStock
         ' itself.
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockBrand As New SyncIMSStockBrand(ProcessIsDownloadAll)
-        ' The download reports its problems through ProcessLog. The status below is decided only
-        ' by whether that log has any text afterwards.
-        lcSyncIMSStockBrand.SynchronizeData(pbarMaster, ProcessLog)
-        ' The log write uses its own list, so problems saving the log row are kept apart from the
-        ' download messages that set the status.
+        ' The download reports its problems through this step's own list. The status below is
+        ' decided only by whether that list has any text afterwards, so an earlier step's
+        ' messages do not fail this one.
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockBrand.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             ' Every @name in this text has a matching SetParameter below. Renaming one means
             ' changing both.
@@ -93,9 +92,9 @@ Public Class ics80010SyncSubCompStock
                 ' Now is read when the parameter is set, which is after SynchronizeData returns
                 ' and before the row is written.
                 .SetParameter("SyncEndTime", Now)
-                ' The status is Success only when ProcessLog is empty. Any text at all, even a
+                ' The status is Success only when the step's list is empty. Any text at all, even a
                 ' warning, records the step as Failed.
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
@@ -103,16 +102,15 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
                 ' The same text that decided the status is stored, so a Failed row carries its
                 ' reason.
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             ' The whole exception, including its stack trace, is kept as text.
             lcProcessLog.Add(ex.ToString)
-            ' ProcessLog is replaced here, so the steps that follow in StartProcess receive this
-            ' list instead of the earlier one.
-            ProcessLog = lcProcessLog
         End Try
+        ' The step's messages, with any error saving its log row, are added to ProcessLog.
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -122,8 +120,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockGroup()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockGroup As New SyncIMSStockGroup(ProcessIsDownloadAll)
-        lcSyncIMSStockGroup.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockGroup.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -133,19 +131,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -155,8 +153,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockCategory()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockCategory As New SyncIMSStockCategory(ProcessIsDownloadAll)
-        lcSyncIMSStockCategory.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockCategory.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -166,19 +164,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -188,8 +186,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockColor()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockColor As New SyncIMSStockColor(ProcessIsDownloadAll)
-        lcSyncIMSStockColor.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockColor.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -199,19 +197,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -221,8 +219,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockSize()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockSize As New SyncIMSStockSize(ProcessIsDownloadAll)
-        lcSyncIMSStockSize.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockSize.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -232,19 +230,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -255,8 +253,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockUDGroup1()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockUDGroup1 As New SyncIMSStockUDGroup1(ProcessIsDownloadAll)
-        lcSyncIMSStockUDGroup1.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockUDGroup1.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -266,19 +264,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -288,8 +286,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockUDGroup2()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockUDGroup2 As New SyncIMSStockUDGroup2(ProcessIsDownloadAll)
-        lcSyncIMSStockUDGroup2.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockUDGroup2.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -299,19 +297,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -321,8 +319,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockUDGroup3()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockUDGroup3 As New SyncIMSStockUDGroup3(ProcessIsDownloadAll)
-        lcSyncIMSStockUDGroup3.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockUDGroup3.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -332,19 +330,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -354,8 +352,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadStockUom()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSStockUOM As New SyncIMSStockUOM(ProcessIsDownloadAll)
-        lcSyncIMSStockUOM.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockUOM.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -365,19 +363,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -389,8 +387,8 @@ Public Class ics80010SyncSubCompStock
         ' Me is passed along with the download-all flag, as it is for the item and stock-location
         ' syncs.
         Dim lcSyncIMSStockBarcode As New SyncIMSStockBarcode(ProcessIsDownloadAll, Me)
-        lcSyncIMSStockBarcode.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockBarcode.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -400,19 +398,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -423,8 +421,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadCompany()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSCommonCompany As New SyncIMSCommonCompany(ProcessIsDownloadAll)
-        lcSyncIMSCommonCompany.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSCommonCompany.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -434,19 +432,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -456,8 +454,8 @@ Public Class ics80010SyncSubCompStock
     Private Sub DownloadLocation()
         Dim lcProcessStartTime As DateTime = Now
         Dim lcSyncIMSCommonLocation As New SyncIMSCommonLocation(ProcessIsDownloadAll)
-        lcSyncIMSCommonLocation.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSCommonLocation.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -467,19 +465,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 
@@ -490,8 +488,8 @@ Public Class ics80010SyncSubCompStock
         Dim lcProcessStartTime As DateTime = Now
         ' Me is passed along with the download-all flag.
         Dim lcSyncIMSStockCompany As New SyncIMSStockCompany(ProcessIsDownloadAll, Me)
-        lcSyncIMSStockCompany.SynchronizeData(pbarMaster, ProcessLog)
         Dim lcProcessLog As SmartAccErrMsgList = New SmartAccErrMsgList()
+        lcSyncIMSStockCompany.SynchronizeData(pbarMaster, lcProcessLog)
         Try
             Dim lcCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With lcCmd
@@ -502,19 +500,19 @@ Public Class ics80010SyncSubCompStock
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If ProcessLog.Text = String.Empty Then
+                If lcProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lcProcessLog.Text, True)
                 .ExecuteNonQueryCommand(lcProcessLog)
             End With
         Catch ex As Exception
             lcProcessLog.Add(ex.ToString)
-            ProcessLog = lcProcessLog
         End Try
+        If lcProcessLog.Count > 0 Then ProcessLog.Add(lcProcessLog.Text)
 
     End Sub
 

@@ -67,9 +67,9 @@ Public Class ics80020SyncSubCompCustomer
         Dim SyncObj As New SyncIMSAcTerm(Me.ProcessIsDownloadAll)
         ' SynchronizeData runs outside the Try below, so an exception it throws skips this step's
         ' log row and leaves StartProcess, and the later steps do not run. Messages it writes into
-        ' ProcessLog instead decide this step's status.
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
+        ' DlErrMsg instead decide this step's status.
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -83,9 +83,8 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                ' Status rests only on whether ProcessLog is empty at this point. Any text in it
-                ' records Failed, whether it came from this step's download or was there before.
-                If Me.ProcessLog.Text = String.Empty Then
+                ' Status rests only on whether this step's download put any text in DlErrMsg.
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
@@ -93,17 +92,14 @@ Public Class ics80020SyncSubCompCustomer
                 ' Records whether the run was started from the panel's buttons or by the timer, as
                 ' the base class set it.
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
-                ' Errors the command reports into DlErrMsg without throwing stay in that local
-                ' list. ProcessLog changes only in the Catch.
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
+                ' Errors the command reports into DlErrMsg reach ProcessLog with the download's.
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            ' From here ProcessLog holds the exception text from writing the log row rather than
-            ' the download messages. Whatever reads ProcessLog after this step sees that text.
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -112,8 +108,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcArea()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcArea(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -123,19 +119,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -144,8 +140,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcCusGroup()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcCusGroup(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -155,19 +151,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -176,8 +172,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcCusUDGroup()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcCusUDGroup(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -187,19 +183,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -208,8 +204,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcSalesmanGroup()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcSalesmanGroup(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -219,19 +215,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -240,8 +236,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcSalesman()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcSalesman(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -251,19 +247,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -272,8 +268,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcCurrency()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcCurrency(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -283,19 +279,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -304,8 +300,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcMemberEthnic()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcMemberEthnic(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -315,19 +311,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -336,8 +332,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcMemberIncome()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcMemberIncome(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -347,19 +343,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -368,8 +364,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcMemberOccupation()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcMemberOccupation(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -379,19 +375,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
     ''' <summary>
@@ -401,8 +397,8 @@ Public Class ics80020SyncSubCompCustomer
     Private Sub DownloadAcCustomer()
         Dim DLDate As DateTime = Now
         Dim SyncObj As New SyncIMSAcCustomer(Me.ProcessIsDownloadAll)
-        SyncObj.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
         Dim DlErrMsg As New SmartAccErrMsgList
+        SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
             Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -413,19 +409,19 @@ Public Class ics80020SyncSubCompCustomer
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", DLDate)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If DlErrMsg.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", DlErrMsg.Text, True)
                 .ExecuteNonQueryCommand(DlErrMsg)
             End With
         Catch ex As Exception
             DlErrMsg.Add(ex.ToString)
-            Me.ProcessLog = DlErrMsg
         End Try
+        If DlErrMsg.Count > 0 Then Me.ProcessLog.Add(DlErrMsg.Text)
 
     End Sub
 

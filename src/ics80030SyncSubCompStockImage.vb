@@ -31,9 +31,9 @@ Public Class ics80030SyncSubCompStockImage
         tmStart = Now
 
         'Table 1 - Stock Image
-        Call New SyncIMSStockImage(ProcessIsDownloadAll).SynchronizeData(pbarMaster, ProcessLog)
-
         Dim lErrMsgList As New SmartAccErrMsgList
+        Call New SyncIMSStockImage(ProcessIsDownloadAll).SynchronizeData(pbarMaster, lErrMsgList)
+
         Try
             oDbExt = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With oDbExt
@@ -44,18 +44,18 @@ Public Class ics80030SyncSubCompStockImage
                 .SetParameter("SyncEndTime", Now)
                 ' Any text in the process log marks the run Failed; only an empty log counts as
                 ' Success.
-                If ProcessLog.Text = String.Empty Then
+                If lErrMsgList.Text = String.Empty Then
                     .SetParameter("SyncStatus", ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", lErrMsgList.Text, True)
                 .ExecuteNonQueryCommand(lErrMsgList)
             End With
         Catch oEx As Exception
             lErrMsgList.Add(oEx.ToString)
-            ProcessLog = lErrMsgList
         End Try
+        If lErrMsgList.Count > 0 Then ProcessLog.Add(lErrMsgList.Text)
     End Sub
 End Class

@@ -47,11 +47,11 @@ Public Class ics80040SyncSubCompSupplier
         ' ProcessIsDownloadAll is passed to the step's constructor, so the full-or-update choice
         ' is fixed when the step starts.
         Dim syncAcTerm As New SyncIMSAcTerm(Me.ProcessIsDownloadAll)
-        ' ProcessLog is passed in and read back below. Its text after this call decides the status
-        ' written to the log.
-        syncAcTerm.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
-
+        ' The step's own list is passed in and read back below. Its text after this call decides
+        ' the status written to the log, and it is added to ProcessLog at the end.
         Dim err As New SmartAccErrMsgList
+        syncAcTerm.SynchronizeData(Me.pbarMaster, err)
+
         Try
             Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With cmd
@@ -62,25 +62,23 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", iProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                ' Success only when ProcessLog holds no text at this point. Any text at all is
+                ' Success only when err holds no text at this point. Any text at all is
                 ' logged as Failed.
-                If Me.ProcessLog.Text = String.Empty Then
+                If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
                 ' The full log text is stored with the row, so a Failed row keeps its messages.
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", err.Text, True)
                 .ExecuteNonQueryCommand(err)
             End With
         Catch ex As Exception
             ' Raised while writing the log row, not while downloading.
             err.Add(ex.ToString)
-            ' Replaces ProcessLog rather than appending to it. The download messages are no longer
-            ' in it, only err's entries and this exception.
-            Me.ProcessLog = err
         End Try
+        If err.Count > 0 Then Me.ProcessLog.Add(err.Text)
     End Sub
 
     ''' <summary>
@@ -91,9 +89,9 @@ Public Class ics80040SyncSubCompSupplier
         iProcessStartTime = Now
 
         Dim syncAcSupGroup As New SyncIMSAcSupGroup(Me.ProcessIsDownloadAll)
-        syncAcSupGroup.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
-
         Dim err As New SmartAccErrMsgList
+        syncAcSupGroup.SynchronizeData(Me.pbarMaster, err)
+
         Try
             Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With cmd
@@ -102,19 +100,19 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", iProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", err.Text, True)
                 .ExecuteNonQueryCommand(err)
             End With
         Catch ex As Exception
             err.Add(ex.ToString)
-            Me.ProcessLog = err
         End Try
+        If err.Count > 0 Then Me.ProcessLog.Add(err.Text)
     End Sub
 
     ''' <summary>
@@ -125,9 +123,9 @@ Public Class ics80040SyncSubCompSupplier
         iProcessStartTime = Now
 
         Dim syncAcSupUDGroup As New SyncIMSAcSupUDGroup(Me.ProcessIsDownloadAll)
-        syncAcSupUDGroup.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
-
         Dim err As New SmartAccErrMsgList
+        syncAcSupUDGroup.SynchronizeData(Me.pbarMaster, err)
+
         Try
             Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With cmd
@@ -136,19 +134,19 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", iProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", err.Text, True)
                 .ExecuteNonQueryCommand(err)
             End With
         Catch ex As Exception
             err.Add(ex.ToString)
-            Me.ProcessLog = err
         End Try
+        If err.Count > 0 Then Me.ProcessLog.Add(err.Text)
     End Sub
 
     ''' <summary>
@@ -159,9 +157,9 @@ Public Class ics80040SyncSubCompSupplier
         iProcessStartTime = Now
 
         Dim syncAcCurrency As New SyncIMSAcCurrency(Me.ProcessIsDownloadAll)
-        syncAcCurrency.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
-
         Dim err As New SmartAccErrMsgList
+        syncAcCurrency.SynchronizeData(Me.pbarMaster, err)
+
         Try
             Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With cmd
@@ -170,19 +168,19 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", iProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", err.Text, True)
                 .ExecuteNonQueryCommand(err)
             End With
         Catch ex As Exception
             err.Add(ex.ToString)
-            Me.ProcessLog = err
         End Try
+        If err.Count > 0 Then Me.ProcessLog.Add(err.Text)
     End Sub
 
     ''' <summary>
@@ -193,9 +191,9 @@ Public Class ics80040SyncSubCompSupplier
         iProcessStartTime = Now
 
         Dim syncAcSupplier As New SyncIMSAcSupplier(Me.ProcessIsDownloadAll)
-        syncAcSupplier.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
-
         Dim err As New SmartAccErrMsgList
+        syncAcSupplier.SynchronizeData(Me.pbarMaster, err)
+
         Try
             Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With cmd
@@ -204,18 +202,18 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", iProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
-                If Me.ProcessLog.Text = String.Empty Then
+                If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", err.Text, True)
                 .ExecuteNonQueryCommand(err)
             End With
         Catch ex As Exception
             err.Add(ex.ToString)
-            Me.ProcessLog = err
         End Try
+        If err.Count > 0 Then Me.ProcessLog.Add(err.Text)
     End Sub
 End Class

@@ -21,9 +21,9 @@ Public Class ics80060SyncSubCompStockMatrix
         Dim dtNow As DateTime = Now
 
         Dim syncIMSData As New SyncIMSStockMatrix(Me.ProcessIsDownloadAll)
-        syncIMSData.SynchronizeData(Me.pbarMaster, Me.ProcessLog)
-
         Dim errMsgList As New SmartAccErrMsgList
+        syncIMSData.SynchronizeData(Me.pbarMaster, errMsgList)
+
         Try
             Dim cmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
             With cmd
@@ -34,23 +34,21 @@ Public Class ics80060SyncSubCompStockMatrix
                 .SetParameter("SyncDate", Today)
                 .SetParameter("SyncStartTime", dtNow)
                 .SetParameter("SyncEndTime", Now)
-                ' Any text in ProcessLog marks the run Failed; only an empty log counts as
+                ' Any text in errMsgList marks the run Failed; only an empty list counts as
                 ' Success.
-                If Me.ProcessLog.Text = String.Empty Then
+                If errMsgList.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", Me.ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", Me.ProcessLog.Text, True)
+                .SetParameter("SyncLog", errMsgList.Text, True)
 
                 .ExecuteNonQueryCommand(errMsgList)
             End With
         Catch ex As Exception
             errMsgList.Add(ex.ToString)
-            ' This replaces the run log, which then holds the logging error instead of the sync
-            ' messages.
-            Me.ProcessLog = errMsgList
         End Try
+        If errMsgList.Count > 0 Then Me.ProcessLog.Add(errMsgList.Text)
     End Sub
 End Class

@@ -43,11 +43,10 @@ Public Class ics80070SyncSubCompPOSPurchaseHistorySource
         ' True after Download All and False after Update.
         Dim LSyncAdapter As New SyncIMSAcPOSPurchaseHistorySource(ProcessIsDownloadAll)
 
-        ' Progress goes to pbarMaster. Sync errors land in ProcessLog, which decides the status
-        ' below.
-        LSyncAdapter.SynchronizeData(pbarMaster, ProcessLog)
-
+        ' Progress goes to pbarMaster. Sync errors land in LProcessLog, which decides the status
+        ' below and is added to ProcessLog at the end.
         Dim LProcessLog As New SmartAccErrMsgList
+        LSyncAdapter.SynchronizeData(pbarMaster, LProcessLog)
 
         Try
             Dim LCmd As New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
@@ -59,21 +58,19 @@ Public Class ics80070SyncSubCompPOSPurchaseHistorySource
                 .SetParameter("SyncStartTime", LStartTime)
                 .SetParameter("SyncEndTime", Now)
                 ' The status is taken from the log: any text means Failed.
-                If ProcessLog.Text = String.Empty Then
+                If LProcessLog.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
                 Else
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Failed.ToString, True)
                 End If
                 .SetParameter("SyncTriggerMethod", ProcessTriggerMethod.ToString, True)
-                .SetParameter("SyncLog", ProcessLog.Text, True)
+                .SetParameter("SyncLog", LProcessLog.Text, True)
 
                 .ExecuteNonQueryCommand(LProcessLog)
             End With
         Catch ex As Exception
-            ' ProcessLog then holds only this logging step's messages, and the sync's own messages
-            ' are dropped.
             LProcessLog.Add(ex.ToString)
-            ProcessLog = LProcessLog
         End Try
+        If LProcessLog.Count > 0 Then ProcessLog.Add(LProcessLog.Text)
     End Sub
 End Class

@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Stands in for starting the product's server socket and its SQL Server databases: starts
 # PostgreSQL 15, creates and loads the databases smarthq and smartbranch (from
-# ServerSocket/schema.sql) when they are missing, builds stubs/ServerSocket if needed and starts it
+# ServerSocket/schema.sql) when they are missing or were loaded from another schema.sql, builds stubs/ServerSocket if needed and starts it
 # in the background on 127.0.0.1:${SERVER_PORT:-8099}/bin, then waits until it answers.
 # Its pid and log go to ${SERVER_RUN_DIR:-/tmp/smart-server-socket-<port>}. Running it again while
 # the server answers does nothing.
@@ -36,15 +36,19 @@ for _ in $(seq 1 30); do
 done
 as_postgres pg_isready -q
 
+# Each database's comment holds the checksum of the schema.sql it was loaded from.
+SCHEMA_SUM="$(md5sum < "$HERE/ServerSocket/schema.sql" | cut -d' ' -f1)"
 for DB in "${DATABASES[@]}"; do
-  if [ -z "$(as_postgres psql -tA -v db="$DB" <<< "SELECT 1 FROM pg_database WHERE datname = :'db'")" ]; then
+  if [ "$(as_postgres psql -tA -v db="$DB" <<< "SELECT shobj_description(oid, 'pg_database') FROM pg_database WHERE datname = :'db'")" != "$SCHEMA_SUM" ]; then
     echo "creating database $DB"
+    as_postgres dropdb --if-exists "$DB"
     as_postgres createdb "$DB"
     if ! as_postgres psql -q -v ON_ERROR_STOP=1 -d "$DB" < "$HERE/ServerSocket/schema.sql" > "$RUN_DIR/schema-$DB.log" 2>&1; then
       cat "$RUN_DIR/schema-$DB.log" >&2
       as_postgres dropdb "$DB"
       exit 1
     fi
+    as_postgres psql -q -d "$DB" <<< "COMMENT ON DATABASE $DB IS '$SCHEMA_SUM'"
   fi
 done
 

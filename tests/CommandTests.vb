@@ -27,9 +27,22 @@ Public Class CommandTests
     Public Sub DatesAndDateTimesTakeTheirFormats()
         Dim cmd As New SmartBranchCommand("Exec p @D#d, @T#t, @E#t")
         cmd.SetParameter("D", New DateTime(2024, 2, 3, 4, 5, 6))
-        cmd.SetParameter("T", New DateTime(2024, 2, 3, 4, 5, 6))
+        cmd.SetParameter("T", New DateTime(2024, 2, 3, 4, 5, 6, 789))
         cmd.SetParameter("E", "", True)
-        Assert.Equal("Exec p '2024-02-03', '2024-02-03 04:05:06', NULL", cmd.GenerateScript(cmd.SQL))
+        Assert.Equal("Exec p '2024-02-03', '2024-02-03 04:05:06.789', NULL", cmd.GenerateScript(cmd.SQL))
+    End Sub
+
+    <Fact>
+    Public Sub NumbersTakeAPointWhateverTheCulture()
+        Dim saved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Dim cmd As New SmartBranchCommand("Exec p @R#n")
+            cmd.SetParameter("R", 1.5)
+            Assert.Equal("Exec p 1.5", cmd.GenerateScript(cmd.SQL))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = saved
+        End Try
     End Sub
 
     <Fact>

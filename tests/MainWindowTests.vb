@@ -13,9 +13,7 @@ Public Class MainWindowTests
         Assert.True(main.nfiMain.Visible)
         main.ShowToolStripMenuItem.PerformClick()
         Assert.True(main.Visible)
-        main.MinimizeToTrayToolStripMenuItem.PerformClick()
-        Assert.True(main.Visible)
-        main.chkMinimize.EditValue = True
+        ' The tray menu's Minimize To Tray hides the window even with auto-minimize off.
         main.MinimizeToTrayToolStripMenuItem.PerformClick()
         Assert.False(main.Visible)
     End Sub

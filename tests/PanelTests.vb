@@ -110,9 +110,13 @@ Public Class PanelTests
     Public Sub StockImagePanelCopiesImages()
         UseRegisteredSocket()
         Using panel As New ics80030SyncSubCompStockImage
-            AssertDownloadAllThenUpdate(panel, panel.btnDownloadAll, panel.btnUpdate,
+            Dim sStock As String = AssertDownloadAllThenUpdate(panel, panel.btnDownloadAll, panel.btnUpdate,
                 "Insert Into AcStockCompany (AcStockCompanyID, AcCompanyID, AcStockID, AcStockUOMID, StockBarcode) Values ('{0}', 'HQ', '{0}', 'UNIT', '{0}')" & vbCrLf &
-                "Insert Into AcStockPOSImage (AcCompanyID, AcStockID, AcStockUOMID, ImageDisplay, EditDate) Values ('HQ', '{0}', 'UNIT', 0x89504E47, {1})", "AcStockPOSImage", "AcStockID")
+                "Insert Into AcStockPOSImage (AcCompanyID, AcStockID, AcStockUOMID, ImageDisplay, EditDate) Values ('HQ', '{0}', 'UNIT', 0x89504E47, {1})" & vbCrLf &
+                "Insert Into AcStockCompany (AcStockCompanyID, AcCompanyID, AcStockID, AcStockUOMID, StockBarcode) Values ('{0}X', 'OTHER', '{0}X', 'UNIT', '{0}')" & vbCrLf &
+                "Insert Into AcStockPOSImage (AcCompanyID, AcStockID, AcStockUOMID, ImageDisplay, EditDate) Values ('OTHER', '{0}X', 'UNIT', 0x89504E47, {1})", "AcStockPOSImage", "AcStockID")
+            ' Another company's stock with the same barcode is not copied.
+            Assert.False(BranchHas("AcStockPOSImage", "AcStockID", sStock & "X"))
         End Using
     End Sub
 
@@ -123,6 +127,34 @@ Public Class PanelTests
             AssertDownloadAllThenUpdate(panel, panel.btnDownloadAll, panel.btnUpdate,
                 "Insert Into AcSupplier (AcSupplierID, AcSupplierName, EditDate) Values ('{0}', 'Supplier', {1})", "AcSupplier", "AcSupplierID")
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub NullDatesAndRatesGoAsNullAndEditTimesKeepTheirMilliseconds()
+        UseRegisteredSocket()
+        Dim sCurrency As String = NewID("C"), sGroup As String = NewID("G")
+        HqExecute(String.Format("Insert Into AcCurrency (AcCurrencyID, AcCurrencyDesc, CreateDate, EditDate, CurrencyRate) Values ('{0}', 'Never edited', NULL, NULL, NULL)", sCurrency))
+        HqExecute(String.Format("Insert Into AcSupGroup (AcSupGroupID, AcSupGroupDesc, EditDate) Values ('{0}', 'Group', '2001-02-03 04:05:06.789')", sGroup))
+        Using panel As New ics80040SyncSubCompSupplier
+            RunProcess(panel, panel.btnDownloadAll)
+        End Using
+        Assert.True(IsDBNull(BranchTable(String.Format("Select EditDate From AcCurrency Where AcCurrencyID = '{0}'", sCurrency)).Rows(0)(0)))
+        Assert.Equal(New DateTime(2001, 2, 3, 4, 5, 6, 789), BranchTable(String.Format("Select EditDate From AcSupGroup Where AcSupGroupID = '{0}'", sGroup)).Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedRunKeepsItsErrorForTheStatusDialogAndTheServerLog()
+        Dim sSocketID As String = NewID("U")
+        ' Not registered on headquarters, so the company lookup of the run finds no row and throws.
+        UseStandIn(sSocketID)
+        LogInBoth()
+        Using panel As New ics80050SyncSubCompStockBOM
+            panel.btnDownloadAll.PerformClick()
+            WaitFor(Function() panel.ProcessTriggerMethod = SmartSyncControl.ProcessTriggerMethodEnum.Auto)
+            Assert.Equal(SmartSyncControl.ProcessStatusEnum.Failed, panel.ProcessStatus)
+            Assert.NotEqual("", panel.ProcessLog.Text)
+        End Using
+        Assert.NotEqual("", HqTable(String.Format("Select SyncLog From AcClientSocketSubCompSyncAsProcessLog Where AcClientSocketSubCompID = '{0}'", sSocketID)).Rows(0)(0).ToString)
     End Sub
 
     <Fact>
@@ -148,11 +180,13 @@ Public Class PanelTests
     <Fact>
     Public Sub POSPurchaseHistorySourcePanelCopiesSources()
         Dim sSocketID As String = UseRegisteredSocket()
-        Dim sSource As String = NewID("P")
-        HqExecute(String.Format("Insert Into AcPOSPurchaseHistorySource (AcPOSPurchaseHistorySourceID, AcPOSPurchaseHistorySourceDesc, DatabaseName) Values ('{0}', 'Source', 'db')", sSource))
+        Dim sSource As String
         Using panel As New ics80070SyncSubCompPOSPurchaseHistorySource
-            RunProcess(panel, panel.btnDownloadAll)
+            sSource = AssertDownloadAllThenUpdate(panel, panel.btnDownloadAll, panel.btnUpdate,
+                "Insert Into AcPOSPurchaseHistorySource (AcPOSPurchaseHistorySourceID, AcPOSPurchaseHistorySourceDesc, DatabaseName, EditDate) Values ('{0}', 'Source', 'db', {1})",
+                "AcPOSPurchaseHistorySource", "AcPOSPurchaseHistorySourceID")
         End Using
+        ' The update keeps the rows that did not change.
         Assert.True(BranchHas("AcPOSPurchaseHistorySource", "AcPOSPurchaseHistorySourceID", sSource))
         Dim dtLog As DataTable = HqTable(String.Format("Select AcClientSocketSubCompSyncID From AcClientSocketSubCompSyncAsProcessLog Where AcClientSocketSubCompID = '{0}'", sSocketID))
         Assert.All(dtLog.Rows.Cast(Of DataRow), Sub(dr) Assert.Equal("POSPurHistorySource", dr(0)))

@@ -9,14 +9,15 @@ Public Class SettingsTests
         With SmartClientEmbeddedDB.Instance
             .WritePropertyAcApplication("Y")
             .WritePropertyAcApplicationWithSocketID("SOCKET1")
-            .WritePropertyServerConnection(New AcServerConnection With {.AcServerIPHost = "hq", .AcServerPort = "1", .AcServerProtocol = "https", .AcServerDatabase = "db1", .AcServerUserName = "u1", .AcServerPassword = "p1"})
-            .WritePropertyBranchConnection(New AcServerConnection With {.AcServerIPHost = "branch", .AcServerPort = "2", .AcServerProtocol = "http", .AcServerDatabase = "db2", .AcServerUserName = "u2", .AcServerPassword = "p2"})
+            .WritePropertyServerConnection(New AcServerConnection With {.AcServerIPHost = "hq", .AcServerPort = "1", .AcServerProtocol = "https", .AcServerDatabase = "db1", .AcServerUserName = "u1", .AcServerPassword = "hq-secret"})
+            .WritePropertyBranchConnection(New AcServerConnection With {.AcServerIPHost = "branch", .AcServerPort = "2", .AcServerProtocol = "http", .AcServerDatabase = "db2", .AcServerUserName = "u2", .AcServerPassword = "branch-secret"})
             .WritePropertyBranchCompanyID("CO2")
             .WritePropertySubCompSyncStockSetting(New AcSubCompSyncStockSetting With {.CopyIfNewStockPrice3 = "Y", .CopyIfChangeStockCost = "Y"})
             .RefreshProperty()
+            Assert.DoesNotContain("secret", IO.File.ReadAllText(.DatasetFile))
             Assert.Equal({"Y", "SOCKET1", "100"}, {.EnableLogFile, .AcClientSocketID, .ImageDownloadRowPerBatch})
-            Assert.Equal({"hq", "1", "https", "db1", "u1", "p1"}, {.ServerConnection.AcServerIPHost, .ServerConnection.AcServerPort, .ServerConnection.AcServerProtocol, .ServerConnection.AcServerDatabase, .ServerConnection.AcServerUserName, .ServerConnection.AcServerPassword})
-            Assert.Equal({"branch", "2", "db2", "u2", "p2", "CO2"}, {.BranchConnection.AcServerIPHost, .BranchConnection.AcServerPort, .BranchConnection.AcServerDatabase, .BranchConnection.AcServerUserName, .BranchConnection.AcServerPassword, .BranchConnection.AcCompanyID})
+            Assert.Equal({"hq", "1", "https", "db1", "u1", "hq-secret"}, {.ServerConnection.AcServerIPHost, .ServerConnection.AcServerPort, .ServerConnection.AcServerProtocol, .ServerConnection.AcServerDatabase, .ServerConnection.AcServerUserName, .ServerConnection.AcServerPassword})
+            Assert.Equal({"branch", "2", "db2", "u2", "branch-secret", "CO2"}, {.BranchConnection.AcServerIPHost, .BranchConnection.AcServerPort, .BranchConnection.AcServerDatabase, .BranchConnection.AcServerUserName, .BranchConnection.AcServerPassword, .BranchConnection.AcCompanyID})
             Assert.Equal({"Y", "Y", "N"}, {.SubCompStockSetting.CopyIfNewStockPrice3, .SubCompStockSetting.CopyIfChangeStockCost, .SubCompStockSetting.CopyIfNewStockCost})
         End With
     End Sub

@@ -416,7 +416,7 @@ CREATE FUNCTION pfsyncimsacmemberoccupationaddnewupdateexists(p_acmemberoccupati
 -- with the rows returned, so changed rows alone would drop the others.
 CREATE FUNCTION pfsyncimsacpospurchasehistorysourceselect(p_acclientsocketid text, p_isupdateonly text, p_lastsyncdate timestamp)
   RETURNS SETOF acpospurchasehistorysource LANGUAGE sql AS $$
-  SELECT * FROM acpospurchasehistorysource $$;
+  SELECT * FROM acpospurchasehistorysource WHERE syncwanted(editdate, p_isupdateonly, p_lastsyncdate) $$;
 CREATE FUNCTION pfsyncimsacpospurchasehistorysourceaddnewupdateexists(
     p_acpospurchasehistorysourceid text, p_acpospurchasehistorysourcedesc text, p_databasename text,
     p_isactive text, p_createby text, p_createdate timestamp, p_editby text, p_editdate timestamp,
