@@ -359,8 +359,8 @@ Public Class SyncIMSStockBrand
                 .SetParameter("AcStockBrandID", dr.Item("AcStockBrandID").ToString, True)
                 .SetParameter("AcStockBrandDesc", dr.Item("AcStockBrandDesc").ToString, True)
                 .SetParameter("CreateBy", dr.Item("CreateBy").ToString, True)
-                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one stops the
-                ' remaining rows.
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a
+                ' null one stops the remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(dr.Item("CreateDate")))
                 .SetParameter("EditBy", dr.Item("EditBy").ToString, True)
                 .SetParameter("EditDate", If(IsDBNull(dr.Item("EditDate")), "", dr.Item("EditDate")))
@@ -417,8 +417,8 @@ Public Class SyncIMSStockCategory
                 .SetParameter("AcStockCategoryID", dr.Item("AcStockCategoryID").ToString, True)
                 .SetParameter("AcStockCategoryDesc", dr.Item("AcStockCategoryDesc").ToString, True)
                 .SetParameter("CreateBy", dr.Item("CreateBy").ToString, True)
-                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one stops the
-                ' remaining rows.
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a
+                ' null one stops the remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(dr.Item("CreateDate")))
                 .SetParameter("EditBy", dr.Item("EditBy").ToString, True)
                 .SetParameter("EditDate", If(IsDBNull(dr.Item("EditDate")), "", dr.Item("EditDate")))
@@ -473,8 +473,8 @@ Public Class SyncIMSStockColor
                 .SetParameter("AcStockColorID", dr.Item("AcStockColorID").ToString, True)
                 .SetParameter("AcStockColorDesc", dr.Item("AcStockColorDesc").ToString, True)
                 .SetParameter("CreateBy", dr.Item("CreateBy").ToString, True)
-                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one stops the
-                ' remaining rows.
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a
+                ' null one stops the remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(dr.Item("CreateDate")))
                 .SetParameter("EditBy", dr.Item("EditBy").ToString, True)
                 .SetParameter("EditDate", If(IsDBNull(dr.Item("EditDate")), "", dr.Item("EditDate")))

@@ -48,8 +48,8 @@ Public Class SyncIMSAcArea
                 .SetParameter("AcAreaID", drData.Item("AcAreaID").ToString, True)
                 .SetParameter("AcAreaDesc", drData.Item("AcAreaDesc").ToString, True)
                 .SetParameter("CreateBy", drData.Item("CreateBy").ToString, True)
-                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a null one ends the
-                ' whole loop, not just this row.
+                ' A null EditDate is sent as NULL. CreateDate is converted outside the Try, so a
+                ' null one ends the whole loop, not just this row.
                 .SetParameter("CreateDate", Convert.ToDateTime(drData.Item("CreateDate")))
                 .SetParameter("EditBy", drData.Item("EditBy").ToString, True)
                 .SetParameter("EditDate", If(IsDBNull(drData.Item("EditDate")), "", drData.Item("EditDate")))

@@ -48,8 +48,8 @@ Public Class SyncIMSAcCusGroup
                 .SetParameter("AcCusGroupID", drData.Item("AcCusGroupID").ToString, True)
                 .SetParameter("AcCusGroupDesc", drData.Item("AcCusGroupDesc").ToString, True)
                 .SetParameter("CreateBy", drData.Item("CreateBy").ToString, True)
-                ' A null EditDate is sent as NULL. CreateDate is converted before the Try, so a null one stops the
-                ' loop for all remaining rows.
+                ' A null EditDate is sent as NULL. CreateDate is converted before the Try, so a
+                ' null one stops the loop for all remaining rows.
                 .SetParameter("CreateDate", Convert.ToDateTime(drData.Item("CreateDate")))
                 .SetParameter("EditBy", drData.Item("EditBy").ToString, True)
                 .SetParameter("EditDate", If(IsDBNull(drData.Item("EditDate")), "", drData.Item("EditDate")))

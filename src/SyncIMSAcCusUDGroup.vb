@@ -35,8 +35,8 @@ Public Class SyncIMSAcCusUDGroup
             cmdMaster.SetParameter("AcCusUDGroupID", drv("AcCusUDGroupID").ToString, True)
             cmdMaster.SetParameter("AcCusUDGroupDesc", drv("AcCusUDGroupDesc").ToString, True)
             cmdMaster.SetParameter("CreateBy", drv("CreateBy").ToString, True)
-            ' A null EditDate is sent as NULL. Convert.ToDateTime throws on a null CreateDate outside the Try,
-            ' so it stops the sync rather than logging the row.
+            ' A null EditDate is sent as NULL. Convert.ToDateTime throws on a null CreateDate
+            ' outside the Try, so it stops the sync rather than logging the row.
             cmdMaster.SetParameter("CreateDate", Convert.ToDateTime(drv("CreateDate")))
             cmdMaster.SetParameter("EditBy", drv("EditBy").ToString, True)
             cmdMaster.SetParameter("EditDate", If(IsDBNull(drv("EditDate")), "", drv("EditDate")))
