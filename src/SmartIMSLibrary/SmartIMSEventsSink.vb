@@ -11,20 +11,20 @@ Namespace SmartIMSLibrary
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnMandatoryClose(ByVal __Handlers As IROEventSinkHandlers, ByVal __Message As IMessage)
             Dim i As Integer
-            Dim Par0 As String
-            Dim Par1 As String
+            Dim aClientID As String
+            Dim aReason As String
 
             ' Both fields are read once, before the loop, so every handler receives the same two
             ' values; keep the reads in the order of the message fields.
-            Par0 = __Message.ReadWideString("aClientID")
-            Par1 = __Message.ReadWideString("aReason")
+            aClientID = __Message.ReadWideString("aClientID")
+            aReason = __Message.ReadWideString("aReason")
 
             i = 0
             ' With no registered handlers the message is still read but nothing is called.
             Do While i < __Handlers.Count
                 ' Each registered handler must implement IHTTPChatServerEvents; otherwise
                 ' DirectCast throws and the remaining handlers are not called.
-                DirectCast(__Handlers(i), IHTTPChatServerEvents).OnMandatoryClose(Par0, Par1)
+                DirectCast(__Handlers(i), IHTTPChatServerEvents).OnMandatoryClose(aClientID, aReason)
                 i = i + 1
             Loop
         End Sub
@@ -32,16 +32,16 @@ Namespace SmartIMSLibrary
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnSystemShutdown(ByVal __Handlers As IROEventSinkHandlers, ByVal __Message As IMessage)
             Dim i As Integer
-            Dim Par0 As Integer
-            Dim Par1 As String
+            Dim aShutdownDelay As Integer
+            Dim aReason As String
 
             ' The Int32 is read ahead of the reason, matching the field order for this event.
-            Par0 = __Message.ReadInt32("aShutdownDelay")
-            Par1 = __Message.ReadWideString("aReason")
+            aShutdownDelay = __Message.ReadInt32("aShutdownDelay")
+            aReason = __Message.ReadWideString("aReason")
 
             i = 0
             Do While i < __Handlers.Count
-                DirectCast(__Handlers(i), IHTTPChatServerEvents).OnSystemShutdown(Par0, Par1)
+                DirectCast(__Handlers(i), IHTTPChatServerEvents).OnSystemShutdown(aShutdownDelay, aReason)
                 i = i + 1
             Loop
         End Sub
@@ -56,17 +56,17 @@ Namespace SmartIMSLibrary
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnRequestApproval(ByVal __Handlers As IROEventSinkHandlers, ByVal __Message As IMessage)
             Dim i As Integer
-            Dim Par0 As String
-            Dim Par1 As String
+            Dim aTransactionID As String
+            Dim aApproverUserID As String
 
-            Par0 = __Message.ReadWideString("aTransactionID")
-            Par1 = __Message.ReadWideString("aApproverUserID")
+            aTransactionID = __Message.ReadWideString("aTransactionID")
+            aApproverUserID = __Message.ReadWideString("aApproverUserID")
 
             i = 0
             Do While i < __Handlers.Count
                 ' Handlers here must implement ISmartIMSApprovalEvents, or the cast throws and the
                 ' rest are skipped.
-                DirectCast(__Handlers(i), ISmartIMSApprovalEvents).OnRequestApproval(Par0, Par1)
+                DirectCast(__Handlers(i), ISmartIMSApprovalEvents).OnRequestApproval(aTransactionID, aApproverUserID)
                 i = i + 1
             Loop
         End Sub
@@ -79,17 +79,17 @@ Namespace SmartIMSLibrary
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnRespondApproval(ByVal __Handlers As IROEventSinkHandlers, ByVal __Message As IMessage)
             Dim i As Integer
-            Dim Par0 As String
-            Dim Par1 As String
+            Dim aTransactionID As String
+            Dim aRequestorID As String
 
-            Par0 = __Message.ReadWideString("aTransactionID")
-            Par1 = __Message.ReadWideString("aRequestorID")
+            aTransactionID = __Message.ReadWideString("aTransactionID")
+            aRequestorID = __Message.ReadWideString("aRequestorID")
 
             i = 0
             Do While i < __Handlers.Count
                 ' Handlers here must implement ISmartIMSApprovalRespondEvents for the cast to
                 ' succeed.
-                DirectCast(__Handlers(i), ISmartIMSApprovalRespondEvents).OnRespondApproval(Par0, Par1)
+                DirectCast(__Handlers(i), ISmartIMSApprovalRespondEvents).OnRespondApproval(aTransactionID, aRequestorID)
                 i = i + 1
             Loop
         End Sub

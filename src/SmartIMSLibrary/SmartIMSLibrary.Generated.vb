@@ -106,32 +106,32 @@ Namespace SmartIMSLibrary
 
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnLogin(ByVal __Handlers As RemObjects.SDK.IROEventSinkHandlers, ByVal __Message As RemObjects.SDK.IMessage)
-            Dim Par0 As TUserInfo = DirectCast(__Message.Read("aUserInfo", GetType(TUserInfo), RemObjects.SDK.StreamingFormat.Default), TUserInfo)
+            Dim aUserInfo As TUserInfo = DirectCast(__Message.Read("aUserInfo", GetType(TUserInfo), RemObjects.SDK.StreamingFormat.Default), TUserInfo)
             Dim i As Integer = 0
             Do While i < __Handlers.Count
-                DirectCast(__Handlers(i), IHTTPChatEvents).OnLogin(Par0)
+                DirectCast(__Handlers(i), IHTTPChatEvents).OnLogin(aUserInfo)
                 i = i + 1
             Loop
         End Sub
 
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnLogout(ByVal __Handlers As RemObjects.SDK.IROEventSinkHandlers, ByVal __Message As RemObjects.SDK.IMessage)
-            Dim Par0 As String = __Message.ReadWideString("aUserID")
+            Dim aUserID As String = __Message.ReadWideString("aUserID")
             Dim i As Integer = 0
             Do While i < __Handlers.Count
-                DirectCast(__Handlers(i), IHTTPChatEvents).OnLogout(Par0)
+                DirectCast(__Handlers(i), IHTTPChatEvents).OnLogout(aUserID)
                 i = i + 1
             Loop
         End Sub
 
         <System.Reflection.Obfuscation(Exclude:=True)>
         Public Shared Sub Invoke_OnSendMessage(ByVal __Handlers As RemObjects.SDK.IROEventSinkHandlers, ByVal __Message As RemObjects.SDK.IMessage)
-            Dim Par0 As String = __Message.ReadWideString("aSenderUserID")
-            Dim Par1 As String = __Message.ReadWideString("aMessage")
-            Dim Par2 As Boolean = __Message.ReadBoolean("aIsPrivateMessage")
+            Dim aSenderUserID As String = __Message.ReadWideString("aSenderUserID")
+            Dim aMessage As String = __Message.ReadWideString("aMessage")
+            Dim aIsPrivateMessage As Boolean = __Message.ReadBoolean("aIsPrivateMessage")
             Dim i As Integer = 0
             Do While i < __Handlers.Count
-                DirectCast(__Handlers(i), IHTTPChatEvents).OnSendMessage(Par0, Par1, Par2)
+                DirectCast(__Handlers(i), IHTTPChatEvents).OnSendMessage(aSenderUserID, aMessage, aIsPrivateMessage)
                 i = i + 1
             Loop
         End Sub

@@ -99,12 +99,12 @@ Namespace SmartIMSLibrary
             ' Binary results are read through the generic Read with an explicit type and
             ' StreamingFormat.Default. The type passed here must match what the server returns
             ' under "Result".
-            Dim __loc1 As RemObjects.SDK.Types.Binary = CType(__Message.Read("Result", GetType(RemObjects.SDK.Types.Binary), RemObjects.SDK.StreamingFormat.Default),RemObjects.SDK.Types.Binary)
+            Dim __Result As RemObjects.SDK.Types.Binary = CType(__Message.Read("Result", GetType(RemObjects.SDK.Types.Binary), RemObjects.SDK.StreamingFormat.Default),RemObjects.SDK.Types.Binary)
 
             ' Clear comes only after every reply field has been read into a local. Moving it above
             ' the Read would leave nothing to read.
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -136,10 +136,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCompressDataToFile(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCompressDataToFile
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -172,10 +172,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCompressDataToRecord(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCompressDataToRecord
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -202,10 +202,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCustomSQLExecuteCommand(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCustomSQLExecuteCommand
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -229,10 +229,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndGetFileList(ByVal __AsyncResult As System.IAsyncResult) As TFileInfo() Implements ISmartIMSService_Async.EndGetFileList
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As TFileInfo() = CType(__Message.Read("Result", GetType(TFileInfo()), RemObjects.SDK.StreamingFormat.Default),TFileInfo())
+            Dim __Result As TFileInfo() = CType(__Message.Read("Result", GetType(TFileInfo()), RemObjects.SDK.StreamingFormat.Default),TFileInfo())
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -263,10 +263,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndDownloadFilePart(ByVal __AsyncResult As System.IAsyncResult) As RemObjects.SDK.Types.Binary Implements ISmartIMSService_Async.EndDownloadFilePart
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As RemObjects.SDK.Types.Binary = CType(__Message.Read("Result", GetType(RemObjects.SDK.Types.Binary), RemObjects.SDK.StreamingFormat.Default),RemObjects.SDK.Types.Binary)
+            Dim __Result As RemObjects.SDK.Types.Binary = CType(__Message.Read("Result", GetType(RemObjects.SDK.Types.Binary), RemObjects.SDK.StreamingFormat.Default),RemObjects.SDK.Types.Binary)
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -293,10 +293,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndDownloadFile(ByVal __AsyncResult As System.IAsyncResult) As RemObjects.SDK.Types.Binary Implements ISmartIMSService_Async.EndDownloadFile
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As RemObjects.SDK.Types.Binary = CType(__Message.Read("Result", GetType(RemObjects.SDK.Types.Binary), RemObjects.SDK.StreamingFormat.Default),RemObjects.SDK.Types.Binary)
+            Dim __Result As RemObjects.SDK.Types.Binary = CType(__Message.Read("Result", GetType(RemObjects.SDK.Types.Binary), RemObjects.SDK.StreamingFormat.Default),RemObjects.SDK.Types.Binary)
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -347,10 +347,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndGetSystemVersion(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndGetSystemVersion
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadWideString("Result"),String)
+            Dim __Result As String = __Message.ReadWideString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -374,10 +374,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductIsActivate(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductIsActivate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -401,10 +401,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductRegisteredToCompanyName(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckProductRegisteredToCompanyName
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -427,10 +427,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductRegisteredToCompanyROC(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckProductRegisteredToCompanyROC
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -453,10 +453,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductSerialKey(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckProductSerialKey
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -480,10 +480,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductActivationDate(ByVal __AsyncResult As System.IAsyncResult) As Date Implements ISmartIMSService_Async.EndCheckProductActivationDate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Date = CType(__Message.ReadDateTime("Result"),Date)
+            Dim __Result As Date = __Message.ReadDateTime("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -506,10 +506,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductExpiryDate(ByVal __AsyncResult As System.IAsyncResult) As Date Implements ISmartIMSService_Async.EndCheckProductExpiryDate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Date = CType(__Message.ReadDateTime("Result"),Date)
+            Dim __Result As Date = __Message.ReadDateTime("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -533,10 +533,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductIsExpired(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductIsExpired
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -559,10 +559,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductLicenseType(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckProductLicenseType
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -585,10 +585,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductCountryName(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckProductCountryName
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -612,10 +612,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductLicenseUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckProductLicenseUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -640,10 +640,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_Business_Intelligence(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_Business_Intelligence
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -666,10 +666,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_Promotion(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_Promotion
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -693,10 +693,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductIsBlock(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductIsBlock
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -719,10 +719,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductBlockFromDate(ByVal __AsyncResult As System.IAsyncResult) As Date Implements ISmartIMSService_Async.EndCheckProductBlockFromDate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Date = CType(__Message.ReadDateTime("Result"),Date)
+            Dim __Result As Date = __Message.ReadDateTime("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -745,10 +745,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductBlockMessage(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckProductBlockMessage
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -772,10 +772,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverIsSubscribe(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckCoverIsSubscribe
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -798,10 +798,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverSerialKey(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckCoverSerialKey
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -825,10 +825,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverActivateDate(ByVal __AsyncResult As System.IAsyncResult) As Date Implements ISmartIMSService_Async.EndCheckCoverActivateDate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Date = CType(__Message.ReadDateTime("Result"),Date)
+            Dim __Result As Date = __Message.ReadDateTime("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -851,10 +851,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverExpiryDate(ByVal __AsyncResult As System.IAsyncResult) As Date Implements ISmartIMSService_Async.EndCheckCoverExpiryDate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Date = CType(__Message.ReadDateTime("Result"),Date)
+            Dim __Result As Date = __Message.ReadDateTime("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -878,10 +878,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverDaysToExpire(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckCoverDaysToExpire
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -904,10 +904,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverYearVersion(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckCoverYearVersion
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -931,10 +931,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckServiceProviderName(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckServiceProviderName
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -957,10 +957,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckServiceProviderContactPerson(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckServiceProviderContactPerson
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -983,10 +983,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckServiceProviderTelephone(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckServiceProviderTelephone
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1009,10 +1009,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckServiceProviderFax(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckServiceProviderFax
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1035,10 +1035,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckServiceProviderEmail(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckServiceProviderEmail
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1061,10 +1061,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckServiceProviderWebSite(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckServiceProviderWebSite
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1087,10 +1087,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckSmartAccWebSite(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCheckSmartAccWebSite
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1113,10 +1113,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckCoverDateIsValid(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckCoverDateIsValid
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1139,10 +1139,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicense(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicense
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1166,10 +1166,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1192,10 +1192,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseExpiryDate(ByVal __AsyncResult As System.IAsyncResult) As Date Implements ISmartIMSService_Async.EndCheckLicenseExpiryDate
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Date = CType(__Message.ReadDateTime("Result"),Date)
+            Dim __Result As Date = __Message.ReadDateTime("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1219,10 +1219,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndGetSessionUserList(ByVal __AsyncResult As System.IAsyncResult) As TUserInfo() Implements ISmartIMSService_Async.EndGetSessionUserList
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As TUserInfo() = CType(__Message.Read("Result", GetType(TUserInfo()), RemObjects.SDK.StreamingFormat.Default),TUserInfo())
+            Dim __Result As TUserInfo() = CType(__Message.Read("Result", GetType(TUserInfo()), RemObjects.SDK.StreamingFormat.Default),TUserInfo())
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1247,10 +1247,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndGetSessionUserStringList(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndGetSessionUserStringList
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadUtf8String("Result"),String)
+            Dim __Result As String = __Message.ReadUtf8String("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1335,10 +1335,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCustomSQLGetXML(ByVal __AsyncResult As System.IAsyncResult) As XmlNode Implements ISmartIMSService_Async.EndCustomSQLGetXML
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As XmlNode = CType(__Message.ReadXml("Result"),XmlNode)
+            Dim __Result As XmlNode = __Message.ReadXml("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1365,10 +1365,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCustomSQLGetXMLString(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCustomSQLGetXMLString
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadWideString("Result"),String)
+            Dim __Result As String = __Message.ReadWideString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1396,10 +1396,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCustomSQLClientCommand(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndCustomSQLClientCommand
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadWideString("Result"),String)
+            Dim __Result As String = __Message.ReadWideString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1423,10 +1423,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseSTDAccountingUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseSTDAccountingUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1449,10 +1449,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseSTDInventoryUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseSTDInventoryUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1475,10 +1475,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseSTDFullUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseSTDFullUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1501,10 +1501,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicensePROAccountingUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicensePROAccountingUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1527,10 +1527,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicensePROInventoryUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicensePROInventoryUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1553,10 +1553,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicensePROFullUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicensePROFullUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1579,10 +1579,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseENTAccountingUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseENTAccountingUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1605,10 +1605,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseENTInventoryUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseENTInventoryUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1631,10 +1631,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckLicenseENTFullUserCount(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndCheckLicenseENTFullUserCount
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1658,10 +1658,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_Stock_Matrix(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_Stock_Matrix
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1684,10 +1684,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_Serial_Number(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_Serial_Number
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1710,10 +1710,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_Subsidiary_Company(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_Subsidiary_Company
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1736,10 +1736,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_PurchaseGroupControl(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_PurchaseGroupControl
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1762,10 +1762,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_PurchaseRequestControl(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_PurchaseRequestControl
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1788,10 +1788,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_LocationControl(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_LocationControl
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1814,10 +1814,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_AdvanceMultiCurrency(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_AdvanceMultiCurrency
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1841,10 +1841,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceShopify(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceShopify
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1867,10 +1867,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceSmartShoppe(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceSmartShoppe
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1893,10 +1893,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceLazada(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceLazada
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1919,10 +1919,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_Marketplace11Street(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_Marketplace11Street
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1945,10 +1945,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceOnlineStore(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceOnlineStore
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1972,10 +1972,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceShoppe2GoBasic(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceShoppe2GoBasic
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -1998,10 +1998,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceShoppe2GoPlus(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceShoppe2GoPlus
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -2024,10 +2024,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndCheckProductAllow_MarketplaceShoppe2GoPremium(ByVal __AsyncResult As System.IAsyncResult) As Boolean Implements ISmartIMSService_Async.EndCheckProductAllow_MarketplaceShoppe2GoPremium
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -2057,16 +2057,16 @@ Namespace SmartIMSLibrary
             ' "Result" is read first, then DatabaseFileName, then ErrorMessage. This order must
             ' match the server's reply layout; reordering these reads can misalign them on a
             ' positional stream.
-            Dim __loc1 As Boolean = CType(__Message.ReadBoolean("Result"),Boolean)
+            Dim __Result As Boolean = __Message.ReadBoolean("Result")
 
             ' Both outputs are assigned even when the Boolean is False, so ErrorMessage holds
             ' whatever text the server sent for a failed backup.
-            DatabaseFileName = CType(__Message.ReadAnsiString("DatabaseFileName"),String)
-            ErrorMessage = CType(__Message.ReadAnsiString("ErrorMessage"),String)
+            DatabaseFileName = __Message.ReadAnsiString("DatabaseFileName")
+            ErrorMessage = __Message.ReadAnsiString("ErrorMessage")
             ' Clear follows the last of the three reads. Placing it earlier would drop the outputs
             ' not yet read.
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -2090,10 +2090,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndDatabaseBackupDirectory(ByVal __AsyncResult As System.IAsyncResult) As String Implements ISmartIMSService_Async.EndDatabaseBackupDirectory
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As String = CType(__Message.ReadAnsiString("Result"),String)
+            Dim __Result As String = __Message.ReadAnsiString("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -2117,10 +2117,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndDatabaseBackupProgress(ByVal __AsyncResult As System.IAsyncResult) As Integer Implements ISmartIMSService_Async.EndDatabaseBackupProgress
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As Integer = CType(__Message.ReadInt32("Result"),Integer)
+            Dim __Result As Integer = __Message.ReadInt32("Result")
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
 
         ''' <summary>
@@ -2144,10 +2144,10 @@ Namespace SmartIMSLibrary
         ''' </summary>
         Public Overridable Function EndGetDynamodLicenseInfo(ByVal __AsyncResult As System.IAsyncResult) As TDynamodLicenseInfo Implements ISmartIMSService_Async.EndGetDynamodLicenseInfo
             Dim __Message As RemObjects.SDK.IMessage = CType(__AsyncResult, RemObjects.SDK.IClientAsyncResult).Message
-            Dim __loc1 As TDynamodLicenseInfo = CType(__Message.Read("Result", GetType(TDynamodLicenseInfo), RemObjects.SDK.StreamingFormat.Default),TDynamodLicenseInfo)
+            Dim __Result As TDynamodLicenseInfo = CType(__Message.Read("Result", GetType(TDynamodLicenseInfo), RemObjects.SDK.StreamingFormat.Default),TDynamodLicenseInfo)
 
             __Message.Clear()
-            Return __loc1
+            Return __Result
         End Function
     End Class
 End Namespace
