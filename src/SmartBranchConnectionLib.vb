@@ -70,7 +70,6 @@ Public Class SmartBranchCommand
 
     Private Sub ParseParameters(SqlString As String, startChar As Char, endChar As Char)
         Dim index As Integer
-        Dim tmp As String = ""
         Dim paramNameStr As String = ""
         Dim paramType As Char
         Dim startIdx As Integer
@@ -81,7 +80,6 @@ Public Class SmartBranchCommand
         Try
             ''step 1 find the starting char :@
             For index = 0 To paramLength - 1 Step 1
-                tmp = SqlString.Substring(index, 1)
                 If SqlString.Substring(index, 1) = startChar Then
                     startIdx = index
                     endIdx = -1
@@ -133,11 +131,10 @@ Public Class SmartBranchCommand
         Dim sqlString As String
         Dim sqlLength As Integer
         Dim paramNameStr As String = ""
-        Dim [cType] As Char
+        Dim paramType As Char
         Dim startIdx As Integer
         Dim secondStartIdx As Integer
         Dim endIdx As Integer
-        Dim tmp As String
 
         Dim sqlFilter As String
         Dim drFilters() As DataRow
@@ -152,7 +149,6 @@ Public Class SmartBranchCommand
         Try
             ''step 1 find the starting char :@
             For index = 0 To sqlLength - 1 Step 1
-                tmp = sqlString.Substring(index, 1)
                 If sqlString.Substring(index, 1) = StartChar Then
                     startIdx = index
                     endIdx = -1
@@ -172,7 +168,7 @@ Public Class SmartBranchCommand
                             ''we have a closing, save and exit
                             endIdx = secondStartIdx
                             ''get the type now
-                            [cType] = sqlString.Substring(secondStartIdx + 1, 1)
+                            paramType = sqlString.Substring(secondStartIdx + 1, 1)
                             Exit For
                         End If
                     Next
@@ -214,7 +210,7 @@ Public Class SmartBranchCommand
         Dim paramValueString As String
         Dim paramType As String
         Dim tempDate As DateTime
-        Dim tempDateTim As DateTime
+        Dim tempDateTime As DateTime
         Try
             ''search parameter
             sqlFilter = String.Format("ParameterName='{0}'", ParamName)
@@ -254,7 +250,6 @@ Public Class SmartBranchCommand
                         If paramValueString = String.Empty Then
                             drFilters(0)("value") = "NULL"
                         Else
-                            tempDate = New DateTime
                             tempDate = DateTime.Parse(paramValueString)
                             drFilters(0)("value") = String.Format("'{0}'", tempDate.ToString("yyyy-MM-dd"))
                         End If
@@ -263,9 +258,8 @@ Public Class SmartBranchCommand
                         If paramValueString = String.Empty Then
                             drFilters(0)("value") = "NULL"
                         Else
-                            tempDateTim = New DateTime
-                            tempDateTim = DateTime.Parse(paramValueString)
-                            drFilters(0)("value") = String.Format("'{0}'", tempDateTim.ToString("yyyy-MM-dd HH:mm:ss"))
+                            tempDateTime = DateTime.Parse(paramValueString)
+                            drFilters(0)("value") = String.Format("'{0}'", tempDateTime.ToString("yyyy-MM-dd HH:mm:ss"))
                         End If
                     Case Else
                         drFilters(0)("value") = String.Format("'{0}'", paramValueString)
@@ -617,9 +611,7 @@ Public Class SmartBranchConnectionLib
     Public Function DBGetTableFromSQL(sTableName As String, sSQL As String, ByRef eRsc As SmartAccErrMsgList, Optional iMaxRecords As Integer = -1) As DataTable
         Dim dt As New DataTable(sTableName)
         Try
-            Dim ires1 As RemObjects.SDK.Types.Binary
-            ires1 = SmartDynamicSQL.CustomSQLGetData(sSQL, True, iMaxRecords)
-            FSmartBinDataStreamer.ReadDataTable(ires1, "SQLResult", dt, True, True)
+            FSmartBinDataStreamer.ReadDataTable(SmartDynamicSQL.CustomSQLGetData(sSQL, True, iMaxRecords), "SQLResult", dt, True, True)
         Catch ex As Exception
             eRsc.Add("DBGetTableFromSQL Exception with message: " & ex.Message)
         End Try

@@ -325,11 +325,9 @@ Public Class SmartClientEmbeddedDB
 
     Public Sub WritePropertySubCompSyncStockSetting(mySubCompSyncStockSetting As AcSubCompSyncStockSetting)
         With New DataSet
-            Dim oSubCompSyncStockSetting As System.Data.DataTable
             Try
                 .ReadXml(SmartClientEmbeddedDB.Instance.DatasetFile)
-                oSubCompSyncStockSetting = .Tables("AcSubCompSyncStockSetting")
-                With oSubCompSyncStockSetting
+                With .Tables("AcSubCompSyncStockSetting")
 
                     .Rows(0)!CopyIfNewStockCost = mySubCompSyncStockSetting.CopyIfNewStockCost
                     .Rows(0)!CopyIfNewStockPrice1 = mySubCompSyncStockSetting.CopyIfNewStockPrice1
@@ -385,10 +383,8 @@ Public Class SmartClientEmbeddedDB
     Public Function retrieveSmartUpdaterPath() As String
         With New DataSet
             Try
-                Dim mySmartUpdaterPath As String = String.Empty
                 .ReadXml(SmartClientEmbeddedDB.Instance.DatasetFile)
-                mySmartUpdaterPath = .Tables("AcApplication").Rows(0)!SmartUpdaterPath.ToString
-                Return mySmartUpdaterPath
+                Return .Tables("AcApplication").Rows(0)!SmartUpdaterPath.ToString
             Catch ex As Exception
                 Return String.Empty
             Finally

@@ -201,10 +201,8 @@ Public Class SmartConnectionLib
 
     Public Function DBGetTableFromSQL(sTableName As String, sSQL As String, ByRef eRsc As SmartAccErrMsgList, Optional iMaxRecords As Integer = -1) As DataTable
         Dim tblResult As New DataTable(sTableName)
-        Dim FSmartBinData As Types.Binary
         Try
-            FSmartBinData = Me.SmartDynamicSQL.CustomSQLGetData(sSQL, True, iMaxRecords)
-            Me.SmartBinDataStreamer.ReadDataTable(FSmartBinData, "SQLResult", tblResult, True, True)
+            Me.SmartBinDataStreamer.ReadDataTable(Me.SmartDynamicSQL.CustomSQLGetData(sSQL, True, iMaxRecords), "SQLResult", tblResult, True, True)
         Catch ex As Exception
             eRsc.Add("DBGetTableFromSQL Exception with message: " & ex.Message)
         End Try
@@ -222,9 +220,9 @@ Public Class SmartConnectionLib
     End Function
 
     Public Sub GetiCenterAcSystem()
-        Dim p_objBusiness As New SmartCommand("Select SystemVersion + ' Build ' + SystemBuildNumber AS iCenterVersion, SmartSQLClientSocketCompatibleVersion From AcSystem")
+        Dim oCmd As New SmartCommand("Select SystemVersion + ' Build ' + SystemBuildNumber AS iCenterVersion, SmartSQLClientSocketCompatibleVersion From AcSystem")
         Dim astrError As New SmartAccErrMsgList
-        Dim tblDataReturn As DataTable = p_objBusiness.ExecuteDataTable(astrError)
+        Dim tblDataReturn As DataTable = oCmd.ExecuteDataTable(astrError)
         If astrError.Count > 0 Then Throw New Exception(astrError.Text)
         If tblDataReturn.Rows.Count > 0 Then
             SmartUpdaterInfo.Instance.iCenterVersion = tblDataReturn.Rows.Item(0)("iCenterVersion")

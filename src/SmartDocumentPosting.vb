@@ -528,9 +528,9 @@ Public Class SmartDocumentPosting
             ' This procedure takes its key as DocumentNo, while every other command in this class
             ' uses DocumentNumber. The SetParameter name on the next line must stay matched to
             ' this text, not to the other methods.
-            Dim oCmd11 As New SmartCommand("Exec pfAcCashSalesDelete @DocumentNo#s")
-            oCmd11.SetParameter("DocumentNo", strDocumentNumber, True)
-            oCmd11.ExecuteNonQueryCommand(eRsc)
+            Dim oCmdAcCashSalesDelete As New SmartCommand("Exec pfAcCashSalesDelete @DocumentNo#s")
+            oCmdAcCashSalesDelete.SetParameter("DocumentNo", strDocumentNumber, True)
+            oCmdAcCashSalesDelete.ExecuteNonQueryCommand(eRsc)
             ' This call runs only if the first one did not throw. Nothing here inspects eRsc
             ' between the two calls, so if the first records an error in eRsc without throwing,
             ' the second still runs. The two commands are not wrapped in any transaction in this

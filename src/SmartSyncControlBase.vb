@@ -48,7 +48,7 @@ Public Class SmartSyncControlBase
                     ' 10:05 with a 60-minute interval is next due at 11:05. If any step above
                     ' throws, this line is skipped, the next run time stays in the past, and the
                     ' next tick one second later runs again.
-                    Me.ProcessNextRunTime = CDate(Now).AddMinutes(Me.ProcessAutoRunInMinute)
+                    Me.ProcessNextRunTime = Now.AddMinutes(Me.ProcessAutoRunInMinute)
                     ' Failure is judged by entries in the log, not by exceptions. Any message a
                     ' step adds counts as a failure.
                     If Me.ProcessLog.Count > 0 Then
@@ -118,7 +118,7 @@ Public Class SmartSyncControlBase
         Else
             ' While auto-run is off, the next run time follows the clock, so turning it on starts
             ' a run at the next tick.
-            Me.ProcessNextRunTime = CDate(Now)
+            Me.ProcessNextRunTime = Now
             Me.lblNextProcessTime.Text = "Next run: " & Me.ProcessNextRunTime.ToString()
         End If
     End Sub
@@ -154,7 +154,7 @@ Public Class SmartSyncControlBase
         Finally
             ' The first run is due one minute after loading, whatever the stored interval, even
             ' after an error.
-            Me.ProcessNextRunTime = CDate(Now).AddMinutes(1)
+            Me.ProcessNextRunTime = Now.AddMinutes(1)
         End Try
     End Sub
 
