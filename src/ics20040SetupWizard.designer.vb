@@ -84,7 +84,7 @@ Partial Class ics20040SetupWizard
         Me.LabelControl13 = New DevExpress.XtraEditors.LabelControl()
         Me.cboAcCompanyIDSubsidiary = New DevExpress.XtraEditors.LookUpEdit()
         Me.lblConnectStatus3 = New DevExpress.XtraEditors.LabelControl()
-        Me.btnRetrieveCompanyFromHeadquaterServer = New DevExpress.XtraEditors.SimpleButton()
+        Me.btnRetrieveCompanyFromHeadquarterServer = New DevExpress.XtraEditors.SimpleButton()
         Me.btnSaveStep3Setting = New DevExpress.XtraEditors.SimpleButton()
         Me.LabelControl22 = New DevExpress.XtraEditors.LabelControl()
         Me.LabelControl19 = New DevExpress.XtraEditors.LabelControl()
@@ -782,7 +782,7 @@ Partial Class ics20040SetupWizard
         Me.wzStep03.Controls.Add(Me.LabelControl13)
         Me.wzStep03.Controls.Add(Me.cboAcCompanyIDSubsidiary)
         Me.wzStep03.Controls.Add(Me.lblConnectStatus3)
-        Me.wzStep03.Controls.Add(Me.btnRetrieveCompanyFromHeadquaterServer)
+        Me.wzStep03.Controls.Add(Me.btnRetrieveCompanyFromHeadquarterServer)
         Me.wzStep03.Controls.Add(Me.btnSaveStep3Setting)
         Me.wzStep03.Controls.Add(Me.LabelControl22)
         Me.wzStep03.Controls.Add(Me.LabelControl19)
@@ -836,17 +836,17 @@ Partial Class ics20040SetupWizard
         Me.lblConnectStatus3.TabIndex = 112
         Me.lblConnectStatus3.Text = "Message:"
         '
-        'btnRetrieveCompanyFromHeadquaterServer
+        'btnRetrieveCompanyFromHeadquarterServer
         '
-        Me.btnRetrieveCompanyFromHeadquaterServer.Image = My.Resources.Resources.data_find_32
-        Me.btnRetrieveCompanyFromHeadquaterServer.Location = New System.Drawing.Point(173, 75)
-        Me.btnRetrieveCompanyFromHeadquaterServer.Name = "btnRetrieveCompanyFromHeadquaterServer"
-        Me.btnRetrieveCompanyFromHeadquaterServer.Size = New System.Drawing.Size(408, 46)
-        Me.btnRetrieveCompanyFromHeadquaterServer.TabIndex = 1
-        Me.btnRetrieveCompanyFromHeadquaterServer.Text = "Retrieve Company from Headquarter DynaMod"
-        Me.btnRetrieveCompanyFromHeadquaterServer.ToolTip = "Press to retrieve the list of location from connected i-Center"
-        Me.btnRetrieveCompanyFromHeadquaterServer.ToolTipIconType = DevExpress.Utils.ToolTipIconType.Hand
-        Me.btnRetrieveCompanyFromHeadquaterServer.ToolTipTitle = "Retrieve Location from i-Center"
+        Me.btnRetrieveCompanyFromHeadquarterServer.Image = My.Resources.Resources.data_find_32
+        Me.btnRetrieveCompanyFromHeadquarterServer.Location = New System.Drawing.Point(173, 75)
+        Me.btnRetrieveCompanyFromHeadquarterServer.Name = "btnRetrieveCompanyFromHeadquarterServer"
+        Me.btnRetrieveCompanyFromHeadquarterServer.Size = New System.Drawing.Size(408, 46)
+        Me.btnRetrieveCompanyFromHeadquarterServer.TabIndex = 1
+        Me.btnRetrieveCompanyFromHeadquarterServer.Text = "Retrieve Company from Headquarter DynaMod"
+        Me.btnRetrieveCompanyFromHeadquarterServer.ToolTip = "Press to retrieve the list of location from connected i-Center"
+        Me.btnRetrieveCompanyFromHeadquarterServer.ToolTipIconType = DevExpress.Utils.ToolTipIconType.Hand
+        Me.btnRetrieveCompanyFromHeadquarterServer.ToolTipTitle = "Retrieve Location from i-Center"
         '
         'btnSaveStep3Setting
         '
@@ -977,7 +977,7 @@ Partial Class ics20040SetupWizard
     Friend WithEvents txtEnableLogActivity As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents wzStep02 As DevExpress.XtraWizard.WizardPage
     Friend WithEvents wzStep03 As DevExpress.XtraWizard.WizardPage
-    Friend WithEvents btnRetrieveCompanyFromHeadquaterServer As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnRetrieveCompanyFromHeadquarterServer As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents btnSaveStep3Setting As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents LabelControl22 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents LabelControl19 As DevExpress.XtraEditors.LabelControl

@@ -139,7 +139,7 @@ Public Class ics20040SetupWizard
         End If
     End Sub
 
-    Private Sub DoStep01RetriveDatabaseListing()
+    Private Sub DoStep01RetrieveDatabaseListing()
         Try
             SmartConnectionLib.ResetInstance(String.Format("{2}://{0}:{1}/bin", txtAcServerIPHost.Text, txtAcServerPort.Text, txtAcServerProtocol.Text), STR_SmartIMSService, False)
 
@@ -210,7 +210,7 @@ Public Class ics20040SetupWizard
     End Sub
 
     Private Sub btnRetrieveDatabaseListing_Click(sender As Object, e As EventArgs) Handles btnRetrieveDatabaseListing.Click
-        DoStep01RetriveDatabaseListing()
+        DoStep01RetrieveDatabaseListing()
     End Sub
 
     Private Sub btnTestLogin_Click(sender As Object, e As EventArgs) Handles btnTestLogin.Click
@@ -236,7 +236,7 @@ Public Class ics20040SetupWizard
     ''' This is the same sequence as Step 1, but through SmartBranchConnectionLib. Headquarters and
     ''' branch therefore keep separate connection instances.
     ''' </summary>
-    Private Sub DoStep02RetriveDatabaseListing()
+    Private Sub DoStep02RetrieveDatabaseListing()
         Try
             SmartBranchConnectionLib.ResetInstance(String.Format("{2}://{0}:{1}/bin", txtLocalAcServerIPHost.Text, txtLocalAcServerPort.Text, txtLocalAcServerProtocol.Text), STR_SmartIMSService, False)
 
@@ -312,7 +312,7 @@ Public Class ics20040SetupWizard
     End Sub
 
     Private Sub btnLocalRetrieveDatabaseListing_Click(sender As Object, e As EventArgs) Handles btnLocalRetrieveDatabaseListing.Click
-        DoStep02RetriveDatabaseListing()
+        DoStep02RetrieveDatabaseListing()
     End Sub
 
     Private Sub btnLocalTestLogin_Click(sender As Object, e As EventArgs) Handles btnLocalTestLogin.Click
@@ -454,7 +454,7 @@ Public Class ics20040SetupWizard
 
     End Sub
 
-    Private Sub btnRetrieveCompanyFromHeadquaterServer_Click(sender As Object, e As EventArgs) Handles btnRetrieveCompanyFromHeadquaterServer.Click
+    Private Sub btnRetrieveCompanyFromHeadquarterServer_Click(sender As Object, e As EventArgs) Handles btnRetrieveCompanyFromHeadquarterServer.Click
         DoStep03RetrieveCompanyFromHeadQuarterServer()
     End Sub
 

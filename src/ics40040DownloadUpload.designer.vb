@@ -26,7 +26,7 @@ Partial Class ics40040DownloadUpload
         Me.MyIcs80040SyncSubCompSupplier = New SmartIMSSubCompClientSocket.ics80040SyncSubCompSupplier()
         Me.MyIcs80030SyncSubCompStockImage = New SmartIMSSubCompClientSocket.ics80030SyncSubCompStockImage()
         Me.MyIcs80020SyncSubCompCustomer = New SmartIMSSubCompClientSocket.ics80020SyncSubCompCustomer()
-        Me.MyIcs90080SyncIMSStock = New SmartIMSSubCompClientSocket.ics80010SyncSubCompStock()
+        Me.MyIcs80010SyncSubCompStock = New SmartIMSSubCompClientSocket.ics80010SyncSubCompStock()
         Me.xtpCommandCenter = New DevExpress.XtraTab.XtraTabPage()
         Me.btnProcessAllUpdates = New DevExpress.XtraEditors.SimpleButton()
         Me.btnProcessAllUpload = New DevExpress.XtraEditors.SimpleButton()
@@ -57,7 +57,7 @@ Partial Class ics40040DownloadUpload
         Me.xtpSyncProcess.Controls.Add(Me.MyIcs80040SyncSubCompSupplier)
         Me.xtpSyncProcess.Controls.Add(Me.MyIcs80030SyncSubCompStockImage)
         Me.xtpSyncProcess.Controls.Add(Me.MyIcs80020SyncSubCompCustomer)
-        Me.xtpSyncProcess.Controls.Add(Me.MyIcs90080SyncIMSStock)
+        Me.xtpSyncProcess.Controls.Add(Me.MyIcs80010SyncSubCompStock)
         Me.xtpSyncProcess.Name = "xtpSyncProcess"
         Me.xtpSyncProcess.Size = New System.Drawing.Size(1018, 523)
         Me.xtpSyncProcess.Text = "Synchronize Process"
@@ -157,24 +157,24 @@ Partial Class ics40040DownloadUpload
         Me.MyIcs80020SyncSubCompCustomer.Size = New System.Drawing.Size(180, 150)
         Me.MyIcs80020SyncSubCompCustomer.TabIndex = 9
         '
-        'MyIcs90080SyncIMSStock
+        'MyIcs80010SyncSubCompStock
         '
-        Me.MyIcs90080SyncIMSStock.AcClientSocketSyncID = "StockCompany"
-        Me.MyIcs90080SyncIMSStock.Location = New System.Drawing.Point(15, 11)
-        Me.MyIcs90080SyncIMSStock.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.MyIcs90080SyncIMSStock.Name = "MyIcs90080SyncIMSStock"
-        Me.MyIcs90080SyncIMSStock.ProcessAutoRunEnabled = False
-        Me.MyIcs90080SyncIMSStock.ProcessAutoRunInMinute = 60
-        Me.MyIcs90080SyncIMSStock.ProcessEndTime = New Date(2011, 11, 2, 15, 23, 8, 698)
-        Me.MyIcs90080SyncIMSStock.ProcessIsDownloadAll = False
-        Me.MyIcs90080SyncIMSStock.ProcessLog = Nothing
-        Me.MyIcs90080SyncIMSStock.ProcessLogDetail = "Success. Time Elapsed : 0.0140 secs"
-        Me.MyIcs90080SyncIMSStock.ProcessNextRunTime = New Date(2017, 9, 29, 16, 39, 42, 564)
-        Me.MyIcs90080SyncIMSStock.ProcessStartTime = New Date(2011, 11, 2, 15, 23, 8, 684)
-        Me.MyIcs90080SyncIMSStock.ProcessStatus = SmartSyncControl.ProcessStatusEnum.Success
-        Me.MyIcs90080SyncIMSStock.ProcessTriggerMethod = SmartSyncControl.ProcessTriggerMethodEnum.Auto
-        Me.MyIcs90080SyncIMSStock.Size = New System.Drawing.Size(180, 150)
-        Me.MyIcs90080SyncIMSStock.TabIndex = 8
+        Me.MyIcs80010SyncSubCompStock.AcClientSocketSyncID = "StockCompany"
+        Me.MyIcs80010SyncSubCompStock.Location = New System.Drawing.Point(15, 11)
+        Me.MyIcs80010SyncSubCompStock.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.MyIcs80010SyncSubCompStock.Name = "MyIcs80010SyncSubCompStock"
+        Me.MyIcs80010SyncSubCompStock.ProcessAutoRunEnabled = False
+        Me.MyIcs80010SyncSubCompStock.ProcessAutoRunInMinute = 60
+        Me.MyIcs80010SyncSubCompStock.ProcessEndTime = New Date(2011, 11, 2, 15, 23, 8, 698)
+        Me.MyIcs80010SyncSubCompStock.ProcessIsDownloadAll = False
+        Me.MyIcs80010SyncSubCompStock.ProcessLog = Nothing
+        Me.MyIcs80010SyncSubCompStock.ProcessLogDetail = "Success. Time Elapsed : 0.0140 secs"
+        Me.MyIcs80010SyncSubCompStock.ProcessNextRunTime = New Date(2017, 9, 29, 16, 39, 42, 564)
+        Me.MyIcs80010SyncSubCompStock.ProcessStartTime = New Date(2011, 11, 2, 15, 23, 8, 684)
+        Me.MyIcs80010SyncSubCompStock.ProcessStatus = SmartSyncControl.ProcessStatusEnum.Success
+        Me.MyIcs80010SyncSubCompStock.ProcessTriggerMethod = SmartSyncControl.ProcessTriggerMethodEnum.Auto
+        Me.MyIcs80010SyncSubCompStock.Size = New System.Drawing.Size(180, 150)
+        Me.MyIcs80010SyncSubCompStock.TabIndex = 8
         '
         'xtpCommandCenter
         '
@@ -249,7 +249,7 @@ Partial Class ics40040DownloadUpload
     Friend WithEvents xtpCommandCenter As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents btnProcessAllUpdates As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents btnProcessAllUpload As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents MyIcs90080SyncIMSStock As SmartIMSSubCompClientSocket.ics80010SyncSubCompStock
+    Friend WithEvents MyIcs80010SyncSubCompStock As SmartIMSSubCompClientSocket.ics80010SyncSubCompStock
     Friend WithEvents MyIcs80020SyncSubCompCustomer As SmartIMSSubCompClientSocket.ics80020SyncSubCompCustomer
     Friend WithEvents MyIcs80030SyncSubCompStockImage As SmartIMSSubCompClientSocket.ics80030SyncSubCompStockImage
     Friend WithEvents MyIcs80040SyncSubCompSupplier As SmartIMSSubCompClientSocket.ics80040SyncSubCompSupplier

@@ -44,7 +44,7 @@ Public Class ics40040DownloadUpload
                 Throw New ApplicationException("Exception Occured: " & lMsgList.Text)
             End If
 
-            MyIcs90080SyncIMSStock.LoadSetting()
+            MyIcs80010SyncSubCompStock.LoadSetting()
             MyIcs80020SyncSubCompCustomer.LoadSetting()
             MyIcs80030SyncSubCompStockImage.LoadSetting()
             MyIcs80040SyncSubCompSupplier.LoadSetting()

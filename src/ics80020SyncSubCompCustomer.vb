@@ -72,8 +72,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 ' Each step logs under its own enum value so its rows can be told apart from the
                 ' other steps in the same run.
@@ -112,8 +112,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcArea.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -144,8 +144,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcCusGroup.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -176,8 +176,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcCusUDGroup.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -208,8 +208,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcSalesmanGroup.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -240,8 +240,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcSalesman.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -272,8 +272,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcCurrency.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -304,8 +304,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcMemberEthnic.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -336,8 +336,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcMemberIncome.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -368,8 +368,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcMemberOccupation.ToString, True)
                 .SetParameter("SyncDate", Today)
@@ -401,8 +401,8 @@ Public Class ics80020SyncSubCompCustomer
         SyncObj.SynchronizeData(Me.pbarMaster, DlErrMsg)
 
         Try
-            Dim strCmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With strCmd
+            Dim cmd As SmartCommand = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 ' Logged under Customer, the same ID the constructor gives the panel.
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.Customer.ToString, True)

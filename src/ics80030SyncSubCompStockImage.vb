@@ -26,7 +26,7 @@ Public Class ics80030SyncSubCompStockImage
     End Sub
 
     Private Sub DownloadStockImage()
-        Dim tmStart As Date, oDbExt As SmartCommand
+        Dim tmStart As Date, cmd As SmartCommand
         ' Taken before the download so the recorded start and end times bracket the whole sync.
         tmStart = Now
 
@@ -35,8 +35,8 @@ Public Class ics80030SyncSubCompStockImage
         Call New SyncIMSStockImage(ProcessIsDownloadAll).SynchronizeData(pbarMaster, lErrMsgList)
 
         Try
-            oDbExt = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
-            With oDbExt
+            cmd = New SmartCommand("exec pfSetAcClientSocketSubCompSyncAsProcessLog @AcClientSocketID#s, @AcClientSocketSyncID#s, @SyncDate#d, @SyncStartTime#t, @SyncEndTime#t, @SyncStatus#s, @SyncTriggerMethod#s, @SyncLog#s ")
+            With cmd
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance.AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", AcClientSocketSyncIDEnum.StockImage.ToString, True)
                 .SetParameter("SyncDate", Today)

@@ -39,10 +39,10 @@ Public Class ics80040SyncSubCompSupplier
     End Sub
 
     Private Sub DownloadAcTerm()
-        Dim iProcessStartTime As DateTime
+        Dim lcProcessStartTime As DateTime
         ' Taken before SynchronizeData so the logged start-to-end span covers the download itself,
         ' not just the log write.
-        iProcessStartTime = Now
+        lcProcessStartTime = Now
 
         ' ProcessIsDownloadAll is passed to the step's constructor, so the full-or-update choice
         ' is fixed when the step starts.
@@ -60,7 +60,7 @@ Public Class ics80040SyncSubCompSupplier
                 ' Today is read after the download finishes. If a run starts at 23:59 and ends at
                 ' 00:01, SyncDate is the later day while SyncStartTime is from the day before.
                 .SetParameter("SyncDate", Today)
-                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
                 ' Success only when err holds no text at this point. Any text at all is
                 ' logged as Failed.
@@ -85,8 +85,8 @@ Public Class ics80040SyncSubCompSupplier
     ''' Same pattern as DownloadAcTerm, logged under AcSupGroup.
     ''' </summary>
     Private Sub DownloadAcSupGroup()
-        Dim iProcessStartTime As DateTime
-        iProcessStartTime = Now
+        Dim lcProcessStartTime As DateTime
+        lcProcessStartTime = Now
 
         Dim syncAcSupGroup As New SyncIMSAcSupGroup(Me.ProcessIsDownloadAll)
         Dim err As New SmartAccErrMsgList
@@ -98,7 +98,7 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcSupGroup.ToString, True)
                 .SetParameter("SyncDate", Today)
-                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
                 If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
@@ -119,8 +119,8 @@ Public Class ics80040SyncSubCompSupplier
     ''' Same pattern as DownloadAcTerm, logged under AcSupUDGroup.
     ''' </summary>
     Private Sub DownloadAcSupUDGroup()
-        Dim iProcessStartTime As DateTime
-        iProcessStartTime = Now
+        Dim lcProcessStartTime As DateTime
+        lcProcessStartTime = Now
 
         Dim syncAcSupUDGroup As New SyncIMSAcSupUDGroup(Me.ProcessIsDownloadAll)
         Dim err As New SmartAccErrMsgList
@@ -132,7 +132,7 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcSupUDGroup.ToString, True)
                 .SetParameter("SyncDate", Today)
-                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
                 If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
@@ -153,8 +153,8 @@ Public Class ics80040SyncSubCompSupplier
     ''' Same pattern as DownloadAcTerm, logged under AcCurrency.
     ''' </summary>
     Private Sub DownloadAcCurrency()
-        Dim iProcessStartTime As DateTime
-        iProcessStartTime = Now
+        Dim lcProcessStartTime As DateTime
+        lcProcessStartTime = Now
 
         Dim syncAcCurrency As New SyncIMSAcCurrency(Me.ProcessIsDownloadAll)
         Dim err As New SmartAccErrMsgList
@@ -166,7 +166,7 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.AcCurrency.ToString, True)
                 .SetParameter("SyncDate", Today)
-                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
                 If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)
@@ -187,8 +187,8 @@ Public Class ics80040SyncSubCompSupplier
     ''' Same pattern as DownloadAcTerm, logged under Supplier, the panel's own sync ID.
     ''' </summary>
     Private Sub DownloadAcSupplier()
-        Dim iProcessStartTime As DateTime
-        iProcessStartTime = Now
+        Dim lcProcessStartTime As DateTime
+        lcProcessStartTime = Now
 
         Dim syncAcSupplier As New SyncIMSAcSupplier(Me.ProcessIsDownloadAll)
         Dim err As New SmartAccErrMsgList
@@ -200,7 +200,7 @@ Public Class ics80040SyncSubCompSupplier
                 .SetParameter("AcClientSocketID", SmartClientEmbeddedDB.Instance().AcClientSocketID, True)
                 .SetParameter("AcClientSocketSyncID", SmartSyncControl.AcClientSocketSyncIDEnum.Supplier.ToString, True)
                 .SetParameter("SyncDate", Today)
-                .SetParameter("SyncStartTime", iProcessStartTime)
+                .SetParameter("SyncStartTime", lcProcessStartTime)
                 .SetParameter("SyncEndTime", Now)
                 If err.Text = String.Empty Then
                     .SetParameter("SyncStatus", SmartSyncControl.ProcessStatusEnum.Success.ToString, True)

@@ -25,7 +25,7 @@ Public Class DownloadUploadTests
         Assert.Equal({0, 0}, {main.txtTest01HQConnection.SelectedIndex, main.txtTest02BranchConnection.SelectedIndex})
         Dim screen As ics40040DownloadUpload = DownloadUploadScreen(main)
         Assert.True(screen.IsFormOpened)
-        Assert.Equal(15, screen.MyIcs90080SyncIMSStock.ProcessAutoRunInMinute)
+        Assert.Equal(15, screen.MyIcs80010SyncSubCompStock.ProcessAutoRunInMinute)
         Assert.Equal(20, screen.MyIcs80040SyncSubCompSupplier.ProcessAutoRunInMinute)
         Assert.True(screen.MyIcs80040SyncSubCompSupplier.ProcessAutoRunEnabled)
         Assert.False(screen.MyIcs80020SyncSubCompCustomer.ProcessAutoRunEnabled)

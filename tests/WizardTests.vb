@@ -85,7 +85,7 @@ Public Class WizardTests
             FillStep1(wizard, "admin")
             FillStep2(wizard)
             wizard.txtAcClientSocketSubCompID.Text = sSocketID
-            wizard.btnRetrieveCompanyFromHeadquaterServer.PerformClick()
+            wizard.btnRetrieveCompanyFromHeadquarterServer.PerformClick()
             wizard.btnRetrieveCompanyFromSubsidiaryCompanyServer.PerformClick()
             wizard.cboAcCompanyID.EditValue = "HQ"
             wizard.cboAcCompanyIDSubsidiary.EditValue = "HQ"
