@@ -202,11 +202,11 @@ Public Class SyncIMSStockBOM
         If dwFileInfo Is Nothing Then
         Else
             Dim dwFN As String = dwFileInfo.FileName
-            Dim dwTagetDir As String = My.Application.Info.DirectoryPath & "\Download"
-            If Not IO.Directory.Exists(dwTagetDir) Then IO.Directory.CreateDirectory(dwTagetDir)
+            Dim dwTargetDir As String = My.Application.Info.DirectoryPath & "\Download"
+            If Not IO.Directory.Exists(dwTargetDir) Then IO.Directory.CreateDirectory(dwTargetDir)
             ' FileMode.Create truncates any earlier copy, and every chunk writes into this one
             ' stream.
-            Dim dwFileStream As New IO.FileStream(dwTagetDir & "\" & dwFN, IO.FileMode.Create, IO.FileAccess.Write)
+            Dim dwFileStream As New IO.FileStream(dwTargetDir & "\" & dwFN, IO.FileMode.Create, IO.FileAccess.Write)
 
             ' Now that we know how many threads we will need we can set the task pool size 
             ThreadPool.SetMaxThreads(10, 512)
@@ -219,7 +219,7 @@ Public Class SyncIMSStockBOM
             ' ChunkCount was read once above because reading it resets AsyncOpsCount. ChunkSize
             ' must match the value used to count the chunks, or the offsets will not line up.
             For cnt As Integer = 1 To dwChunkCount
-                dwThreadState = New DownloadThreadState(String.Empty, dwFN, dwTagetDir, dwFileStream, ChunkSize, cnt)
+                dwThreadState = New DownloadThreadState(String.Empty, dwFN, dwTargetDir, dwFileStream, ChunkSize, cnt)
                 ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf DownloadFilePart), dwThreadState)
             Next
         End If
@@ -229,7 +229,6 @@ Public Class SyncIMSStockBOM
     ''' eRscMaster rather than thrown.
     ''' </summary>
     Public Sub SynchronizeData(ByVal pbarMaster As DevExpress.XtraEditors.ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
-        Dim tmpHdrID As String = Guid.NewGuid.ToString
         Dim AcCompanyID As String = GetCompanyID()
 
         Dim lvCmd As New SmartCommand("Exec pfSyncSubCompAcStockBOMSelect @AcClientSocketID#s, @AcCompanyID#s, @IsUpdateOnly#s")
@@ -254,8 +253,7 @@ Public Class SyncIMSStockBOM
 
                 ' Nothing is written locally if the server select reported any error.
                 If eRscMaster.Count = 0 And dtServerData.Rows.Count > 0 Then
-                    Dim dvSO As DataView = New DataView(dtServerData)
-                    Using dvStockID As DataView = dvSO
+                    Using dvStockID As New DataView(dtServerData)
                         ' One pass per distinct stock and UOM pair. All BOM lines of a pair are
                         ' replaced together.
                         Dim dtStockID As DataTable = dvStockID.ToTable(True, "AcStockID", "AcStockUOMID")

@@ -57,7 +57,7 @@ Public Class SyncIMSAcArea
                 ' The call is rendered to text here and executed below by a separate command.
                 sbAddEdit.AppendLine(.GenerateScript(.SQL))
 
-                Dim eMsg2 As New SmartAccErrMsgList
+                Dim eRsc As New SmartAccErrMsgList
                 ' A failing row is added to eRscMaster and the loop moves to the next row, so one
                 ' bad record does not stop the sync.
                 Try
@@ -65,8 +65,8 @@ Public Class SyncIMSAcArea
                         .ExecuteNonQueryCommand(eRscMaster)
                     End With
                 Catch ex As Exception
-                    eMsg2.Add(ex.ToString)
-                    eRscMaster.Add(eMsg2.Text)
+                    eRsc.Add(ex.ToString)
+                    eRscMaster.Add(eRsc.Text)
                 End Try
             End With
         Next

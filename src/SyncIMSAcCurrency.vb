@@ -58,7 +58,7 @@ Public Class SyncIMSAcCurrency
                 .SetParameter("CurrencyRate", If(IsDBNull(drData.Item("CurrencyRate")), "", Convert.ToDouble(Convert.ToDecimal(drData.Item("CurrencyRate")))))
                 sbAddEdit.AppendLine(.GenerateScript(.SQL))
 
-                Dim eMsg2 As New SmartAccErrMsgList
+                Dim eRsc As New SmartAccErrMsgList
                 ' Errors are collected, not thrown. A failed row is logged and the next row still
                 ' runs.
                 Try
@@ -67,8 +67,8 @@ Public Class SyncIMSAcCurrency
                         .ExecuteNonQueryCommand(eRscMaster)
                     End With
                 Catch ex As Exception
-                    eMsg2.Add(ex.ToString)
-                    eRscMaster.Add(eMsg2.Text)
+                    eRsc.Add(ex.ToString)
+                    eRscMaster.Add(eRsc.Text)
                 End Try
             End With
         Next

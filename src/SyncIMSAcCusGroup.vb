@@ -58,7 +58,7 @@ Public Class SyncIMSAcCusGroup
                 ' executes.
                 sbAddEdit.AppendLine(.GenerateScript(.SQL))
 
-                Dim eMsg2 As New SmartAccErrMsgList
+                Dim eRsc As New SmartAccErrMsgList
                 ' A failed write is appended to eRscMaster, and the loop carries on with the next
                 ' group.
                 Try
@@ -66,8 +66,8 @@ Public Class SyncIMSAcCusGroup
                         .ExecuteNonQueryCommand(eRscMaster)
                     End With
                 Catch ex As Exception
-                    eMsg2.Add(ex.ToString)
-                    eRscMaster.Add(eMsg2.Text)
+                    eRsc.Add(ex.ToString)
+                    eRscMaster.Add(eRsc.Text)
                 End Try
             End With
         Next

@@ -194,12 +194,12 @@ Partial Public Class SyncIMSStockCompany
         If lFile Is Nothing Then Return
 
         ltarget_filename = lFile.FileName
-        Dim lTargerDirectory As String = My.Application.Info.DirectoryPath & "\Download"
-        If Not Directory.Exists(lTargerDirectory) Then
-            Directory.CreateDirectory(lTargerDirectory)
+        Dim lTargetDirectory As String = My.Application.Info.DirectoryPath & "\Download"
+        If Not Directory.Exists(lTargetDirectory) Then
+            Directory.CreateDirectory(lTargetDirectory)
         End If
         ' FileMode.Create overwrites any existing file of the same name in the Download folder.
-        Dim lFileStream As New FileStream(lTargerDirectory + "\" + ltarget_filename, FileMode.Create, FileAccess.Write)
+        Dim lFileStream As New FileStream(lTargetDirectory + "\" + ltarget_filename, FileMode.Create, FileAccess.Write)
 
         ' SetMaxThreads applies to the whole process's thread pool. It limits how many chunk
         ' downloads run at once, and it also limits any other pool work.
@@ -211,7 +211,7 @@ Partial Public Class SyncIMSStockCompany
         If lNumChunk = 0 Then lFileStream.Close()
         For i As Integer = 1 To lNumChunk
             Dim lThreadState As New DownloadThreadState(String.Empty, ltarget_filename, _
-                                                        lTargerDirectory, lFileStream, _
+                                                        lTargetDirectory, lFileStream, _
                                                         ChunkSize, i)
             ' Each chunk runs on a thread-pool thread. This method returns straight after queuing
             ' them, and completion is signalled only by the last worker to finish.
@@ -224,11 +224,11 @@ Partial Public Class SyncIMSStockCompany
                                ByRef eRscMaster As SmartAccErrMsgList)
         ' A new session ID is generated on every call and passed to the server procedure.
         Dim lSessionID As String = Guid.NewGuid().ToString()
-        Dim lIssuedOrganization As String = GetCompanyID()
+        Dim lCompanyID As String = GetCompanyID()
         Dim lSQL As New SmartCommand("Exec pfSyncSubCompAcStockCompanySelect @AcClientSocketID#s, @SessionID#s, @AcCompanyID#s, @IsUpdateOnly#s")
         lSQL.SetParameter("AcClientSocketID", Me.AcClientSocketID, True)
         lSQL.SetParameter("SessionID", lSessionID, True)
-        lSQL.SetParameter("AcCompanyID", lIssuedOrganization, True)
+        lSQL.SetParameter("AcCompanyID", lCompanyID, True)
         ' A full download asks the server procedure for all rows (IsUpdateOnly = N). Otherwise
         ' only changed rows are requested.
         If Me.IsFreshDownloadAll = True Then
@@ -375,14 +375,14 @@ Partial Public Class SyncIMSStockCompany
                 ' When the branch setting copies cost changes, the fixed-cost history for this
                 ' stock and UOM is read from the server and replaces the branch's copy.
                 If SmartClientEmbeddedDB.Instance.SubCompStockSetting.CopyIfChangeStockCost = "Y" And DR("AcCostingMethodID").ToString = "FIXED COST" Then
-                    Dim lCountStockHeader As New SmartCommand("Select * From AcStockFixedCostAs Where AcCompanyID = @AcCompanyID#s And AcStockID = @AcStockID#s And AcStockUOMID = @AcStockUOMID#s")
+                    Dim lSelectFixedCostAs As New SmartCommand("Select * From AcStockFixedCostAs Where AcCompanyID = @AcCompanyID#s And AcStockID = @AcStockID#s And AcStockUOMID = @AcStockUOMID#s")
                     ' This lookup runs through SmartCommand with the server-side company ID. The
                     ' delete and inserts below run through SmartBranchCommand with the branch
                     ' company ID.
-                    lCountStockHeader.SetParameter("AcCompanyID", lIssuedOrganization, True)
-                    lCountStockHeader.SetParameter("AcStockID", DR("AcStockID").ToString, True)
-                    lCountStockHeader.SetParameter("AcStockUOMID", DR("AcStockUOMID").ToString, True)
-                    Dim lResult As DataTable = lCountStockHeader.ExecuteDataTable(eRscMaster)
+                    lSelectFixedCostAs.SetParameter("AcCompanyID", lCompanyID, True)
+                    lSelectFixedCostAs.SetParameter("AcStockID", DR("AcStockID").ToString, True)
+                    lSelectFixedCostAs.SetParameter("AcStockUOMID", DR("AcStockUOMID").ToString, True)
+                    Dim lResult As DataTable = lSelectFixedCostAs.ExecuteDataTable(eRscMaster)
                     ' With no server history rows, the branch's existing rows are left untouched
                     ' rather than deleted.
                     If lResult.Rows.Count > 0 Then

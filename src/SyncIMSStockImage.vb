@@ -55,24 +55,24 @@ Public Class SyncIMSStockImage
     ''' </summary>
     Public ReadOnly Property ChunkSize As Integer
         Get
-            Dim FileSizeString As String = "64K"
+            Dim ChunkSizeText As String = "64K"
 
-            If FileSizeString.Trim.Length = 0 Then
+            If ChunkSizeText.Trim.Length = 0 Then
                 Throw New System.Exception("Chunk size should be specified.")
             End If
 
             Dim Multiplier As Integer = 1
-            If FileSizeString.EndsWith("K") Then Multiplier = 1024
-            If FileSizeString.EndsWith("M") Then Multiplier = 1048576
+            If ChunkSizeText.EndsWith("K") Then Multiplier = 1024
+            If ChunkSizeText.EndsWith("M") Then Multiplier = 1048576
 
             ' Only a B, K or M suffix is stripped. Any other string must be all digits or
             ' Convert.ToInt32 throws.
-            Dim Volume As String = FileSizeString.Substring(FileSizeString.Length - 1)
-            If Volume = "B" OrElse Volume = "K" OrElse Volume = "M" Then
-                FileSizeString = FileSizeString.Remove(FileSizeString.Length - 1)
+            Dim SizeUnit As String = ChunkSizeText.Substring(ChunkSizeText.Length - 1)
+            If SizeUnit = "B" OrElse SizeUnit = "K" OrElse SizeUnit = "M" Then
+                ChunkSizeText = ChunkSizeText.Remove(ChunkSizeText.Length - 1)
             End If
 
-            Return (Convert.ToInt32(FileSizeString) * Multiplier)
+            Return (Convert.ToInt32(ChunkSizeText) * Multiplier)
         End Get
     End Property
 
@@ -106,7 +106,7 @@ Public Class SyncIMSStockImage
             Dim FileList As TFileInfo() = SmartConnectionLib.Instance.SmartDynamicSQL.GetFileList()
 
             For Each item In FileList
-                CurFileInfoView = DirectCast(item, TFileInfo)
+                CurFileInfoView = item
                 If CurFileInfoView.FileName = sFileName Then
                     Dim Cols() As String = {CurFileInfoView.FileName, CurFileInfoView.Size.ToString(), CurFileInfoView.TypeName}
                     Dim lvItm As New ListViewItem(Cols)
@@ -134,7 +134,7 @@ Public Class SyncIMSStockImage
                 Dim FileList As TFileInfo() = SmartConnectionLib.Instance.SmartDynamicSQL.GetFileList()
 
                 For Each item In FileList
-                    CurFileInfoView = DirectCast(item, TFileInfo)
+                    CurFileInfoView = item
                     If CurFileInfoView.FileName = sFileName Then
                         Dim Cols() As String = {CurFileInfoView.FileName, CurFileInfoView.Size.ToString(), CurFileInfoView.TypeName}
                         lvItm = New ListViewItem(Cols)

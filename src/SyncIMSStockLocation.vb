@@ -41,8 +41,8 @@ Public Class SyncIMSStockLocation
                 If ChunkSizeText.EndsWith("K") Then Multiplier = 1024
                 If ChunkSizeText.EndsWith("M") Then Multiplier = 1024 * 1024
 
-                Dim ValueString = ChunkSizeText.Substring(ChunkSizeText.Length - 1)
-                Select Case ValueString
+                Dim SizeUnit = ChunkSizeText.Substring(ChunkSizeText.Length - 1)
+                Select Case SizeUnit
                     Case "B", "K", "M"
                         ChunkSizeText = ChunkSizeText.Remove(ChunkSizeText.Length - 1)
                 End Select
@@ -199,13 +199,13 @@ Public Class SyncIMSStockLocation
             ResultStream = SmartConnectionLib.Instance.SmartDynamicSQL.DownloadFilePart(DownloadState.FileName, DownloadState.ChunkNo, DownloadState.ChunkSize)
 
             ' Read from the stream 
-            Dim buf As Byte() = New Byte(CInt((DirectCast((ResultStream), MemoryStream).Length - 1)) + 1 - 1) {}
+            Dim buf As Byte() = New Byte(CInt(ResultStream.Length - 1)) {}
             ResultStream.Read(buf, buf.Length)
             ' Seek and write must stay together under the lock. Otherwise another thread could move
             ' Position between them. Chunk 3 at 64K lands at offset 131072.
             SyncLock MyLock
                 ' Move to the correct position in the file where the chunk should be saved
-                DownloadState.FileStream.Position = (DownloadState.ChunkSize) * (CInt((DownloadState.ChunkNo - 1)))
+                DownloadState.FileStream.Position = DownloadState.ChunkSize * (DownloadState.ChunkNo - 1)
                 ' and write the data to the file
                 DownloadState.FileStream.Write(buf, 0, buf.Length)
             End SyncLock

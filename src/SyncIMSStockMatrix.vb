@@ -66,14 +66,14 @@ Public Class SyncIMSStockMatrix
         Get
             ' The default property is used here. Each read asks the server for its file list
             ' again and returns 0 when the file is not there.
-            Dim SelectedFile As TFileInfo = Me(FTargetDownloadFileID + ".zip")
-            If SelectedFile Is Nothing Then
+            Dim targetFile As TFileInfo = Me(FTargetDownloadFileID + ".zip")
+            If targetFile Is Nothing Then
                 Return 0
             End If
             ' This is ceiling division. A size of 150000 with 65536-byte chunks gives 2 whole
             ' chunks plus a remainder of 18928, so 3 chunks.
-            Dim chunkCountValue As Integer = SelectedFile.Size \ ChunkSize
-            If SelectedFile.Size Mod ChunkSize <> 0 Then
+            Dim chunkCountValue As Integer = targetFile.Size \ ChunkSize
+            If targetFile.Size Mod ChunkSize <> 0 Then
                 chunkCountValue += 1
             End If
             FMyUI.pbarMaster.Properties.Maximum = chunkCountValue
@@ -91,8 +91,7 @@ Public Class SyncIMSStockMatrix
             For Each fi In sharedfiles
                 If fi.FileName = sFileName Then
                     Dim FileName As String = fi.FileName
-                    Dim Size As Integer = fi.Size
-                    Dim SSize As String = Size.ToString()
+                    Dim SSize As String = fi.Size.ToString()
                     Dim Type As String = fi.TypeName
                     Dim fileItem As ListViewItem = New ListViewItem(New String() {FileName, SSize, Type})
                     fileItem.Tag = fi
@@ -121,8 +120,7 @@ Public Class SyncIMSStockMatrix
                 For Each fi In sharedfiles
                     If fi.FileName = sFileName Then
                         Dim FileName As String = fi.FileName
-                        Dim Size As Integer = fi.Size
-                        Dim SSize As String = Size.ToString()
+                        Dim SSize As String = fi.Size.ToString()
                         Dim Type As String = fi.TypeName
                         item = New ListViewItem(New String() {FileName, SSize, Type})
                         item.Tag = fi
@@ -165,10 +163,10 @@ Public Class SyncIMSStockMatrix
         Dim state As DownloadThreadState = DirectCast(aState, DownloadThreadState)
         Dim data As Byte()
         Dim ChunkStream As RemObjects.SDK.Types.Binary = Nothing
-        Dim TimeNow As DateTime = DateTime.Now
-        Dim TimeNow2 As DateTime
+        Dim StartTime As DateTime = DateTime.Now
+        Dim EndTime As DateTime
         Dim TimeDiff As TimeSpan
-        Dim DebugString As String = String.Format("{0}: Downloading chunk#{1} has been started...", TimeNow.ToString("HH:mm:ss:ffff"), state.ChunkNo)
+        Dim DebugString As String = String.Format("{0}: Downloading chunk#{1} has been started...", StartTime.ToString("HH:mm:ss:ffff"), state.ChunkNo)
         ' Worker threads cannot touch the progress bar, so log calls go through Invoke onto
         ' the UI thread. Invoke waits until the UI thread has run AddToLog.
         FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), DebugString, False, False)
@@ -187,9 +185,9 @@ Public Class SyncIMSStockMatrix
                 state.FileStream.Write(data, 0, data.Length)
             End SyncLock
 
-            TimeNow2 = DateTime.Now
-            TimeDiff = TimeNow2 - TimeNow
-            DebugString = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", TimeNow2.ToString("HH:mm:ss:ffff"), state.ChunkNo, CLng(TimeDiff.TotalMilliseconds).ToString())
+            EndTime = DateTime.Now
+            TimeDiff = EndTime - StartTime
+            DebugString = String.Format("{0}: Chunk #{1} was downloaded successfully, download takes {2} ms.", EndTime.ToString("HH:mm:ss:ffff"), state.ChunkNo, CLng(TimeDiff.TotalMilliseconds).ToString())
             FMyUI.Invoke(New AddToLogCallback(AddressOf AddToLog), DebugString, True, False)
         Catch ex As Exception
             ' A failed chunk is reported like the others and still counts down below, so the
@@ -259,7 +257,6 @@ Public Class SyncIMSStockMatrix
     ''' of being thrown.
     ''' </summary>
     Public Sub SynchronizeData(pbarMaster As ProgressBarControl, ByRef eRscMaster As SmartAccErrMsgList)
-        Dim vStackFirebird As String = System.Guid.NewGuid.ToString
         Dim AcCompanyID As String
         Dim sCommand As SmartCommand
         AcCompanyID = GetCompanyID()
@@ -282,44 +279,42 @@ Public Class SyncIMSStockMatrix
                 pbarMaster.Position = 0
                 pbarMaster.Properties.Maximum = dtServerData.Rows.Count
                 SmartFileLogger.Instance().WriteToLog("Start (" & dtServerData.Rows.Count.ToString & " records)", "Stock Matrix Download")
-                Dim sCommand2 As SmartCommand
-                sCommand2 = New SmartCommand("SELECT * FROM AcStockMatrixFormat")
-                Dim dtStockFormat As DataTable = sCommand2.ExecuteDataTable(eRscMaster)
+                Dim sCommandFormat As SmartCommand
+                sCommandFormat = New SmartCommand("SELECT * FROM AcStockMatrixFormat")
+                Dim dtStockFormat As DataTable = sCommandFormat.ExecuteDataTable(eRscMaster)
                 If dtStockFormat.Rows.Count > 0 Then
-                    Dim drStockFormat As DataRow = dtStockFormat.Rows.Item(0)
-                    For Each itemStockFormat As DataRow In dtStockFormat.Rows
-                        drStockFormat = itemStockFormat
-                        Dim sbCommand2 As SmartBranchCommand
+                    For Each drStockFormat As DataRow In dtStockFormat.Rows
+                        Dim sbBranchFormat As SmartBranchCommand
                         ' Formats are upserted one statement at a time, outside any
                         ' transaction, and before the matrices that refer to them. Every
                         ' format row is sent on each run, whether or not this is an
                         ' update-only pull.
-                        sbCommand2 = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixFormatAddNewUpdateExists @AcStockMatrixFormatID#s, @AcStockMatrixFormatDesc#s, @StockMatrixType#s, @BarcodeMatrixType#s, @StockPattern#s, @BarcodePattern#s, @StockDescription1Pattern#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n")
-                        sbCommand2.SetParameter("AcStockMatrixFormatID", drStockFormat.Item("AcStockMatrixFormatID").ToString, True)
-                        sbCommand2.SetParameter("AcStockMatrixFormatDesc", drStockFormat.Item("AcStockMatrixFormatDesc").ToString, True)
-                        sbCommand2.SetParameter("StockMatrixType", drStockFormat.Item("StockMatrixType").ToString, True)
-                        sbCommand2.SetParameter("BarcodeMatrixType", drStockFormat.Item("BarcodeMatrixType").ToString, True)
-                        sbCommand2.SetParameter("StockPattern", drStockFormat.Item("StockPattern").ToString, True)
-                        sbCommand2.SetParameter("BarcodePattern", drStockFormat.Item("BarcodePattern").ToString, True)
-                        sbCommand2.SetParameter("StockDescription1Pattern", drStockFormat.Item("StockDescription1Pattern").ToString, True)
-                        sbCommand2.SetParameter("CreateBy", drStockFormat.Item("CreateBy").ToString, True)
+                        sbBranchFormat = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixFormatAddNewUpdateExists @AcStockMatrixFormatID#s, @AcStockMatrixFormatDesc#s, @StockMatrixType#s, @BarcodeMatrixType#s, @StockPattern#s, @BarcodePattern#s, @StockDescription1Pattern#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n")
+                        sbBranchFormat.SetParameter("AcStockMatrixFormatID", drStockFormat.Item("AcStockMatrixFormatID").ToString, True)
+                        sbBranchFormat.SetParameter("AcStockMatrixFormatDesc", drStockFormat.Item("AcStockMatrixFormatDesc").ToString, True)
+                        sbBranchFormat.SetParameter("StockMatrixType", drStockFormat.Item("StockMatrixType").ToString, True)
+                        sbBranchFormat.SetParameter("BarcodeMatrixType", drStockFormat.Item("BarcodeMatrixType").ToString, True)
+                        sbBranchFormat.SetParameter("StockPattern", drStockFormat.Item("StockPattern").ToString, True)
+                        sbBranchFormat.SetParameter("BarcodePattern", drStockFormat.Item("BarcodePattern").ToString, True)
+                        sbBranchFormat.SetParameter("StockDescription1Pattern", drStockFormat.Item("StockDescription1Pattern").ToString, True)
+                        sbBranchFormat.SetParameter("CreateBy", drStockFormat.Item("CreateBy").ToString, True)
                         ' A null or non-date value falls back to the current time instead of
                         ' failing. The header dates below are converted directly, so a null
                         ' date there throws.
                         If Not IsDBNull(drStockFormat.Item("CreateDate")) AndAlso IsDate(drStockFormat.Item("CreateDate")) Then
-                            sbCommand2.SetParameter("CreateDate", Convert.ToDateTime(drStockFormat.Item("CreateDate")))
+                            sbBranchFormat.SetParameter("CreateDate", Convert.ToDateTime(drStockFormat.Item("CreateDate")))
                         Else
-                            sbCommand2.SetParameter("CreateDate", Now())
+                            sbBranchFormat.SetParameter("CreateDate", Now())
                         End If
-                        sbCommand2.SetParameter("EditBy", drStockFormat.Item("EditBy").ToString, True)
+                        sbBranchFormat.SetParameter("EditBy", drStockFormat.Item("EditBy").ToString, True)
                         If Not IsDBNull(drStockFormat.Item("EditDate")) AndAlso IsDate(drStockFormat.Item("EditDate")) Then
-                            sbCommand2.SetParameter("EditDate", Convert.ToDateTime(drStockFormat.Item("EditDate")))
+                            sbBranchFormat.SetParameter("EditDate", Convert.ToDateTime(drStockFormat.Item("EditDate")))
                         Else
-                            sbCommand2.SetParameter("EditDate", Now())
+                            sbBranchFormat.SetParameter("EditDate", Now())
                         End If
                         ' A null Stamp throws here and ends the whole run through the Catch.
-                        sbCommand2.SetParameter("Stamp", Convert.ToInt32(drStockFormat.Item("Stamp")))
-                        sbCommand2.ExecuteNonQueryCommand(eRscMaster)
+                        sbBranchFormat.SetParameter("Stamp", Convert.ToInt32(drStockFormat.Item("Stamp")))
+                        sbBranchFormat.ExecuteNonQueryCommand(eRscMaster)
                     Next
                 End If
                 ' Any error already in eRscMaster skips every matrix, and that includes an
@@ -328,17 +323,17 @@ Public Class SyncIMSStockMatrix
                 If (eRscMaster.Count = 0 And dtServerData.Rows.Count > 0) Then
                     For Each item As DataRow In dtServerData.Rows
                         Dim sbBranchM As SmartBranchCommand
-                        Dim sbBranchD As SmartBranchCommand
+                        Dim sbBranchDDelete As SmartBranchCommand
 
-                        Dim dtBranchD As DataTable
+                        Dim dtServerD As DataTable
 
-                        Dim sbBranchD3 As SmartBranchCommand
-                        Dim sbBranchD2 As SmartBranchCommand
+                        Dim sbBranchChildDelete As SmartBranchCommand
+                        Dim sbBranchDAddNew As SmartBranchCommand
 
-                        Dim dtBranchD2 As DataTable
-                        Dim dtBranchD3 As DataTable
+                        Dim dtServerColor As DataTable
+                        Dim dtServerSize As DataTable
                         Dim strBuilder As System.Text.StringBuilder
-                        Dim sCommand45 As SmartCommand
+                        Dim sCommandD As SmartCommand
 
                         strBuilder = New System.Text.StringBuilder()
                         ' XACT_ABORT ON makes any runtime error in the script roll back the
@@ -463,130 +458,130 @@ Public Class SyncIMSStockMatrix
                         ' rows read below, so a line removed at head office also disappears at
                         ' the branch. This delete must stay ahead of the inserts in the
                         ' script.
-                        sbBranchD = New SmartBranchCommand("DELETE AcStockMatrixD WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
-                        sbBranchD.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
-                        strBuilder.AppendLine(sbBranchM.GenerateScript(sbBranchD.SQL))
+                        sbBranchDDelete = New SmartBranchCommand("DELETE AcStockMatrixD WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
+                        sbBranchDDelete.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
+                        strBuilder.AppendLine(sbBranchM.GenerateScript(sbBranchDDelete.SQL))
 
                         ' Detail rows are read with SmartCommand, the same command type as the
                         ' head-office query above. The rows go into the script as branch
                         ' upserts rather than running one by one.
-                        sCommand45 = New SmartCommand("SELECT * FROM AcStockMatrixD WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
-                        sCommand45.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
-                        dtBranchD = sCommand45.ExecuteDataTable(eRscMaster)
-                        For Each item2 As DataRow In dtBranchD.Rows
-                            sbBranchD2 = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixDAddNewUpdateExists @AcStockMatrixDID#s, @AcStockMatrixMID#s, @AcCompanyID#s, @AcStockID#s, @AcStockUOMID#s, @StockBarcode#s, @StockDescription1#s, @AcStockColorID#s, @AcStockSizeID#s, @StockArticleNo#s, @IsNewRecord#s, @IsStockBarcodeExists#s, @IsStockExists#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
-                            sbBranchD2.SetParameter("AcStockMatrixDID", item2.Item("AcStockMatrixDID").ToString, True)
-                            sbBranchD2.SetParameter("AcStockMatrixMID", item2.Item("AcStockMatrixMID").ToString, True)
-                            sbBranchD2.SetParameter("AcCompanyID", SmartClientEmbeddedDB.Instance.BranchConnection.AcCompanyID, True)
-                            sbBranchD2.SetParameter("AcStockID", item2.Item("AcStockID").ToString, True)
-                            sbBranchD2.SetParameter("AcStockUOMID", item2.Item("AcStockUOMID").ToString, True)
-                            sbBranchD2.SetParameter("StockBarcode", item2.Item("StockBarcode").ToString, True)
-                            sbBranchD2.SetParameter("StockDescription1", item2.Item("StockDescription1").ToString, True)
-                            sbBranchD2.SetParameter("AcStockColorID", item2.Item("AcStockColorID").ToString, True)
-                            sbBranchD2.SetParameter("AcStockSizeID", item2.Item("AcStockSizeID").ToString, True)
-                            sbBranchD2.SetParameter("StockArticleNo", item2.Item("StockArticleNo").ToString, True)
-                            sbBranchD2.SetParameter("IsNewRecord", item2.Item("IsNewRecord").ToString, True)
-                            sbBranchD2.SetParameter("IsStockBarcodeExists", item2.Item("IsStockBarcodeExists").ToString, True)
-                            sbBranchD2.SetParameter("IsStockExists", item2.Item("IsStockExists").ToString, True)
-                            sbBranchD2.SetParameter("CreateBy", item2.Item("CreateBy").ToString, True)
-                            If Not IsDBNull(item2.Item("CreateDate")) AndAlso IsDate(item2.Item("CreateDate")) Then
-                                sbBranchD2.SetParameter("CreateDate", Convert.ToDateTime(item2.Item("CreateDate")))
+                        sCommandD = New SmartCommand("SELECT * FROM AcStockMatrixD WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
+                        sCommandD.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
+                        dtServerD = sCommandD.ExecuteDataTable(eRscMaster)
+                        For Each itemD As DataRow In dtServerD.Rows
+                            sbBranchDAddNew = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixDAddNewUpdateExists @AcStockMatrixDID#s, @AcStockMatrixMID#s, @AcCompanyID#s, @AcStockID#s, @AcStockUOMID#s, @StockBarcode#s, @StockDescription1#s, @AcStockColorID#s, @AcStockSizeID#s, @StockArticleNo#s, @IsNewRecord#s, @IsStockBarcodeExists#s, @IsStockExists#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
+                            sbBranchDAddNew.SetParameter("AcStockMatrixDID", itemD.Item("AcStockMatrixDID").ToString, True)
+                            sbBranchDAddNew.SetParameter("AcStockMatrixMID", itemD.Item("AcStockMatrixMID").ToString, True)
+                            sbBranchDAddNew.SetParameter("AcCompanyID", SmartClientEmbeddedDB.Instance.BranchConnection.AcCompanyID, True)
+                            sbBranchDAddNew.SetParameter("AcStockID", itemD.Item("AcStockID").ToString, True)
+                            sbBranchDAddNew.SetParameter("AcStockUOMID", itemD.Item("AcStockUOMID").ToString, True)
+                            sbBranchDAddNew.SetParameter("StockBarcode", itemD.Item("StockBarcode").ToString, True)
+                            sbBranchDAddNew.SetParameter("StockDescription1", itemD.Item("StockDescription1").ToString, True)
+                            sbBranchDAddNew.SetParameter("AcStockColorID", itemD.Item("AcStockColorID").ToString, True)
+                            sbBranchDAddNew.SetParameter("AcStockSizeID", itemD.Item("AcStockSizeID").ToString, True)
+                            sbBranchDAddNew.SetParameter("StockArticleNo", itemD.Item("StockArticleNo").ToString, True)
+                            sbBranchDAddNew.SetParameter("IsNewRecord", itemD.Item("IsNewRecord").ToString, True)
+                            sbBranchDAddNew.SetParameter("IsStockBarcodeExists", itemD.Item("IsStockBarcodeExists").ToString, True)
+                            sbBranchDAddNew.SetParameter("IsStockExists", itemD.Item("IsStockExists").ToString, True)
+                            sbBranchDAddNew.SetParameter("CreateBy", itemD.Item("CreateBy").ToString, True)
+                            If Not IsDBNull(itemD.Item("CreateDate")) AndAlso IsDate(itemD.Item("CreateDate")) Then
+                                sbBranchDAddNew.SetParameter("CreateDate", Convert.ToDateTime(itemD.Item("CreateDate")))
                             Else
-                                sbBranchD2.SetParameter("CreateDate", Now())
+                                sbBranchDAddNew.SetParameter("CreateDate", Now())
                             End If
-                            sbBranchD2.SetParameter("EditBy", item2.Item("EditBy").ToString, True)
-                            If Not IsDBNull(item2.Item("EditDate")) AndAlso IsDate(item2.Item("EditDate")) Then
-                                sbBranchD2.SetParameter("EditDate", Convert.ToDateTime(item2.Item("EditDate")))
+                            sbBranchDAddNew.SetParameter("EditBy", itemD.Item("EditBy").ToString, True)
+                            If Not IsDBNull(itemD.Item("EditDate")) AndAlso IsDate(itemD.Item("EditDate")) Then
+                                sbBranchDAddNew.SetParameter("EditDate", Convert.ToDateTime(itemD.Item("EditDate")))
                             Else
-                                sbBranchD2.SetParameter("EditDate", Now())
+                                sbBranchDAddNew.SetParameter("EditDate", Now())
                             End If
-                            sbBranchD2.SetParameter("Stamp", Convert.ToInt32(item2.Item("Stamp")))
-                            strBuilder.AppendLine(sbBranchD2.GenerateScript(sbBranchD2.SQL))
+                            sbBranchDAddNew.SetParameter("Stamp", Convert.ToInt32(itemD.Item("Stamp")))
+                            strBuilder.AppendLine(sbBranchDAddNew.GenerateScript(sbBranchDAddNew.SQL))
                         Next
                         ' Colour rows follow the same pattern as the detail rows: delete the
                         ' branch rows for this matrix, then re-add them from head office
                         ' inside the same transaction.
-                        sbBranchD3 = New SmartBranchCommand("DELETE AcStockMatrixColor WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
-                        sbBranchD3.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
-                        strBuilder.AppendLine(sbBranchM.GenerateScript(sbBranchD3.SQL))
-                        Dim sCommand34 As SmartCommand
-                        sCommand34 = New SmartCommand("SELECT * FROM AcStockMatrixColor WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
-                        sCommand34.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
-                        dtBranchD2 = sCommand34.ExecuteDataTable(eRscMaster)
-                        For Each item3 As DataRow In dtBranchD2.Rows
-                            Dim sbBranchD4 As SmartBranchCommand
-                            sbBranchD4 = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixColorAddNewUpdateExists @AcStockMatrixColorID#s, @AcStockMatrixMID#s, @ItemNo#n, @ItemDisplaySeq#n, @AcStockColorID#s, @AcStockColorDesc#s, @MatrixColorStockID#s, @MatrixColorBarcode#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
-                            sbBranchD4.SetParameter("AcStockMatrixColorID", item3.Item("AcStockMatrixColorID").ToString, True)
-                            sbBranchD4.SetParameter("AcStockMatrixMID", item3.Item("AcStockMatrixMID").ToString, True)
+                        sbBranchChildDelete = New SmartBranchCommand("DELETE AcStockMatrixColor WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
+                        sbBranchChildDelete.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
+                        strBuilder.AppendLine(sbBranchM.GenerateScript(sbBranchChildDelete.SQL))
+                        Dim sCommandColor As SmartCommand
+                        sCommandColor = New SmartCommand("SELECT * FROM AcStockMatrixColor WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
+                        sCommandColor.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
+                        dtServerColor = sCommandColor.ExecuteDataTable(eRscMaster)
+                        For Each itemColor As DataRow In dtServerColor.Rows
+                            Dim sbBranchColorAddNew As SmartBranchCommand
+                            sbBranchColorAddNew = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixColorAddNewUpdateExists @AcStockMatrixColorID#s, @AcStockMatrixMID#s, @ItemNo#n, @ItemDisplaySeq#n, @AcStockColorID#s, @AcStockColorDesc#s, @MatrixColorStockID#s, @MatrixColorBarcode#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
+                            sbBranchColorAddNew.SetParameter("AcStockMatrixColorID", itemColor.Item("AcStockMatrixColorID").ToString, True)
+                            sbBranchColorAddNew.SetParameter("AcStockMatrixMID", itemColor.Item("AcStockMatrixMID").ToString, True)
                             ' A null ItemNo or ItemDisplaySeq throws here and ends the whole
                             ' run.
-                            sbBranchD4.SetParameter("ItemNo", Convert.ToInt32(item3.Item("ItemNo")))
-                            sbBranchD4.SetParameter("ItemDisplaySeq", Convert.ToDouble(Convert.ToDecimal(item3.Item("ItemDisplaySeq"))))
-                            sbBranchD4.SetParameter("AcStockColorID", item3.Item("AcStockColorID").ToString, True)
-                            sbBranchD4.SetParameter("AcStockColorDesc", item3.Item("AcStockColorDesc").ToString, True)
-                            sbBranchD4.SetParameter("MatrixColorStockID", item3.Item("MatrixColorStockID").ToString, True)
-                            sbBranchD4.SetParameter("MatrixColorBarcode", item3.Item("MatrixColorBarcode").ToString, True)
-                            sbBranchD4.SetParameter("CreateBy", item3.Item("CreateBy").ToString, True)
-                            If Not IsDBNull(item3.Item("CreateDate")) AndAlso IsDate(item3.Item("CreateDate")) Then
-                                sbBranchD4.SetParameter("CreateDate", Convert.ToDateTime(item3.Item("CreateDate")))
+                            sbBranchColorAddNew.SetParameter("ItemNo", Convert.ToInt32(itemColor.Item("ItemNo")))
+                            sbBranchColorAddNew.SetParameter("ItemDisplaySeq", Convert.ToDouble(Convert.ToDecimal(itemColor.Item("ItemDisplaySeq"))))
+                            sbBranchColorAddNew.SetParameter("AcStockColorID", itemColor.Item("AcStockColorID").ToString, True)
+                            sbBranchColorAddNew.SetParameter("AcStockColorDesc", itemColor.Item("AcStockColorDesc").ToString, True)
+                            sbBranchColorAddNew.SetParameter("MatrixColorStockID", itemColor.Item("MatrixColorStockID").ToString, True)
+                            sbBranchColorAddNew.SetParameter("MatrixColorBarcode", itemColor.Item("MatrixColorBarcode").ToString, True)
+                            sbBranchColorAddNew.SetParameter("CreateBy", itemColor.Item("CreateBy").ToString, True)
+                            If Not IsDBNull(itemColor.Item("CreateDate")) AndAlso IsDate(itemColor.Item("CreateDate")) Then
+                                sbBranchColorAddNew.SetParameter("CreateDate", Convert.ToDateTime(itemColor.Item("CreateDate")))
                             Else
-                                sbBranchD4.SetParameter("CreateDate", Now())
+                                sbBranchColorAddNew.SetParameter("CreateDate", Now())
                             End If
-                            sbBranchD4.SetParameter("EditBy", item3.Item("EditBy").ToString, True)
-                            If Not IsDBNull(item3.Item("EditDate")) AndAlso IsDate(item3.Item("EditDate")) Then
-                                sbBranchD4.SetParameter("EditDate", Convert.ToDateTime(item3.Item("EditDate")))
+                            sbBranchColorAddNew.SetParameter("EditBy", itemColor.Item("EditBy").ToString, True)
+                            If Not IsDBNull(itemColor.Item("EditDate")) AndAlso IsDate(itemColor.Item("EditDate")) Then
+                                sbBranchColorAddNew.SetParameter("EditDate", Convert.ToDateTime(itemColor.Item("EditDate")))
                             Else
-                                sbBranchD4.SetParameter("EditDate", Now())
+                                sbBranchColorAddNew.SetParameter("EditDate", Now())
                             End If
-                            sbBranchD4.SetParameter("Stamp", Convert.ToInt32(item3.Item("Stamp")))
-                            strBuilder.AppendLine(sbBranchD4.GenerateScript(sbBranchD4.SQL))
+                            sbBranchColorAddNew.SetParameter("Stamp", Convert.ToInt32(itemColor.Item("Stamp")))
+                            strBuilder.AppendLine(sbBranchColorAddNew.GenerateScript(sbBranchColorAddNew.SQL))
                         Next
                         ' Size rows use the same delete-then-reinsert pattern, still inside
                         ' this matrix's transaction.
-                        sbBranchD3 = New SmartBranchCommand("DELETE AcStockMatrixSize WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
-                        sbBranchD3.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
-                        strBuilder.AppendLine(sbBranchM.GenerateScript(sbBranchD3.SQL))
-                        Dim sCommand35 As SmartCommand
-                        sCommand35 = New SmartCommand("SELECT * FROM AcStockMatrixSize WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
-                        sCommand35.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
-                        dtBranchD3 = sCommand35.ExecuteDataTable(eRscMaster)
-                        For Each item4 As DataRow In dtBranchD3.Rows
-                            Dim sbBranchD5 As SmartBranchCommand
-                            sbBranchD5 = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixSizeAddNewUpdateExists @AcStockMatrixSizeID#s, @AcStockMatrixMID#s, @ItemNo#n, @ItemDisplaySeq#n, @AcStockSizeID#s, @AcStockSizeDesc#s, @MatrixSizeStockID#s, @MatrixSizeBarcode#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
-                            sbBranchD5.SetParameter("AcStockMatrixSizeID", item4.Item("AcStockMatrixSizeID").ToString, True)
-                            sbBranchD5.SetParameter("AcStockMatrixMID", item4.Item("AcStockMatrixMID").ToString, True)
-                            sbBranchD5.SetParameter("ItemNo", Convert.ToInt32(item4.Item("ItemNo")))
-                            sbBranchD5.SetParameter("ItemDisplaySeq", Convert.ToDouble(Convert.ToDecimal(item4.Item("ItemDisplaySeq"))))
-                            sbBranchD5.SetParameter("AcStockSizeID", item4.Item("AcStockSizeID").ToString, True)
-                            sbBranchD5.SetParameter("AcStockSizeDesc", item4.Item("AcStockSizeDesc").ToString, True)
-                            sbBranchD5.SetParameter("MatrixSizeStockID", item4.Item("MatrixSizeStockID").ToString, True)
-                            sbBranchD5.SetParameter("MatrixSizeBarcode", item4.Item("MatrixSizeBarcode").ToString, True)
-                            sbBranchD5.SetParameter("CreateBy", item4.Item("CreateBy").ToString, True)
-                            If Not IsDBNull(item4.Item("CreateDate")) AndAlso IsDate(item4.Item("CreateDate")) Then
-                                sbBranchD5.SetParameter("CreateDate", Convert.ToDateTime(item4.Item("CreateDate")))
+                        sbBranchChildDelete = New SmartBranchCommand("DELETE AcStockMatrixSize WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
+                        sbBranchChildDelete.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
+                        strBuilder.AppendLine(sbBranchM.GenerateScript(sbBranchChildDelete.SQL))
+                        Dim sCommandSize As SmartCommand
+                        sCommandSize = New SmartCommand("SELECT * FROM AcStockMatrixSize WHERE AcStockMatrixMID = @AcStockMatrixMID#s")
+                        sCommandSize.SetParameter("AcStockMatrixMID", item.Item("AcStockMatrixMID").ToString, True)
+                        dtServerSize = sCommandSize.ExecuteDataTable(eRscMaster)
+                        For Each itemSize As DataRow In dtServerSize.Rows
+                            Dim sbBranchSizeAddNew As SmartBranchCommand
+                            sbBranchSizeAddNew = New SmartBranchCommand("Exec pfSyncSubCompAcStockMatrixSizeAddNewUpdateExists @AcStockMatrixSizeID#s, @AcStockMatrixMID#s, @ItemNo#n, @ItemDisplaySeq#n, @AcStockSizeID#s, @AcStockSizeDesc#s, @MatrixSizeStockID#s, @MatrixSizeBarcode#s, @CreateBy#s, @CreateDate#t, @EditBy#s, @EditDate#t, @Stamp#n ")
+                            sbBranchSizeAddNew.SetParameter("AcStockMatrixSizeID", itemSize.Item("AcStockMatrixSizeID").ToString, True)
+                            sbBranchSizeAddNew.SetParameter("AcStockMatrixMID", itemSize.Item("AcStockMatrixMID").ToString, True)
+                            sbBranchSizeAddNew.SetParameter("ItemNo", Convert.ToInt32(itemSize.Item("ItemNo")))
+                            sbBranchSizeAddNew.SetParameter("ItemDisplaySeq", Convert.ToDouble(Convert.ToDecimal(itemSize.Item("ItemDisplaySeq"))))
+                            sbBranchSizeAddNew.SetParameter("AcStockSizeID", itemSize.Item("AcStockSizeID").ToString, True)
+                            sbBranchSizeAddNew.SetParameter("AcStockSizeDesc", itemSize.Item("AcStockSizeDesc").ToString, True)
+                            sbBranchSizeAddNew.SetParameter("MatrixSizeStockID", itemSize.Item("MatrixSizeStockID").ToString, True)
+                            sbBranchSizeAddNew.SetParameter("MatrixSizeBarcode", itemSize.Item("MatrixSizeBarcode").ToString, True)
+                            sbBranchSizeAddNew.SetParameter("CreateBy", itemSize.Item("CreateBy").ToString, True)
+                            If Not IsDBNull(itemSize.Item("CreateDate")) AndAlso IsDate(itemSize.Item("CreateDate")) Then
+                                sbBranchSizeAddNew.SetParameter("CreateDate", Convert.ToDateTime(itemSize.Item("CreateDate")))
                             Else
-                                sbBranchD5.SetParameter("CreateDate", Now())
+                                sbBranchSizeAddNew.SetParameter("CreateDate", Now())
                             End If
-                            sbBranchD5.SetParameter("EditBy", item4.Item("EditBy").ToString, True)
-                            If Not IsDBNull(item4.Item("EditDate")) AndAlso IsDate(item4.Item("EditDate")) Then
-                                sbBranchD5.SetParameter("EditDate", Convert.ToDateTime(item4.Item("EditDate")))
+                            sbBranchSizeAddNew.SetParameter("EditBy", itemSize.Item("EditBy").ToString, True)
+                            If Not IsDBNull(itemSize.Item("EditDate")) AndAlso IsDate(itemSize.Item("EditDate")) Then
+                                sbBranchSizeAddNew.SetParameter("EditDate", Convert.ToDateTime(itemSize.Item("EditDate")))
                             Else
-                                sbBranchD5.SetParameter("EditDate", Now())
+                                sbBranchSizeAddNew.SetParameter("EditDate", Now())
                             End If
-                            sbBranchD5.SetParameter("Stamp", Convert.ToInt32(item4.Item("Stamp")))
-                            strBuilder.AppendLine(sbBranchD5.GenerateScript(sbBranchD5.SQL))
+                            sbBranchSizeAddNew.SetParameter("Stamp", Convert.ToInt32(itemSize.Item("Stamp")))
+                            strBuilder.AppendLine(sbBranchSizeAddNew.GenerateScript(sbBranchSizeAddNew.SQL))
                         Next
                         ' Every statement for this matrix sits between BEGIN TRAN and this
                         ' COMMIT. Each matrix is its own transaction, so matrices committed
                         ' before a failure stay in the branch database.
                         strBuilder.AppendLine("COMMIT")
 
-                        Dim sb0 As SmartBranchCommand
-                        sb0 = New SmartBranchCommand(strBuilder.ToString)
+                        Dim sbBranchScript As SmartBranchCommand
+                        sbBranchScript = New SmartBranchCommand(strBuilder.ToString)
                         ' One round trip per matrix runs the whole generated script. Errors go
                         ' into eRscMaster. An exception thrown here leaves the loop through
                         ' the Catch below, and later matrices are not written.
-                        sb0.ExecuteNonQueryCommand(eRscMaster)
+                        sbBranchScript.ExecuteNonQueryCommand(eRscMaster)
                     Next
                 End If
             Catch ex As Exception
