@@ -120,9 +120,6 @@ Namespace DevExpress.XtraBars
     Public Class DefaultBarAndDockingController
         Inherits Component
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub

@@ -193,9 +193,6 @@ Namespace DevExpress.XtraEditors
         Inherits Component
         Implements ISupportInitialize
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub

@@ -73,9 +73,6 @@ Namespace DevExpress.XtraTabbedMdi
         Inherits Component
         Implements ISupportInitialize
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub

@@ -7,7 +7,6 @@ Namespace ServerSocket
 
     Public Class Session
         Public Property Database As String
-        Public Property UserID As String
     End Class
 
     Public Module Program
@@ -89,7 +88,7 @@ Namespace ServerSocket
                             If lFound IsNot Nothing Then lUserInfo = New UserInfo With {.UserID = lFound.ToString()}
                         End Using
                     End If
-                    If lUserInfo IsNot Nothing Then Sessions(aRequest.ClientID) = New Session With {.Database = lDatabase, .UserID = lUserInfo.UserID}
+                    If lUserInfo IsNot Nothing Then Sessions(aRequest.ClientID) = New Session With {.Database = lDatabase}
                     Console.WriteLine("{0:s} login {1} on {2}: {3}", DateTime.Now, lUser, lDatabase, lUserInfo IsNot Nothing)
                     aReply.WriteBoolean("Result", lUserInfo IsNot Nothing)
                     aReply.Write("aUserInfo", lUserInfo, GetType(UserInfo), StreamingFormat.Default)
